@@ -1,0 +1,52 @@
+Partial Class FormLocations
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LoadLocationsTable As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tblLocations As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tabLocations As System.Windows.Forms.TabControl
+    Friend WithEvents tpgAll As System.Windows.Forms.TabPage
+    Friend WithEvents tblAllLocations As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvLocations As System.Windows.Forms.DataGridView
+    Friend WithEvents lblAll As System.Windows.Forms.Label
+    Friend WithEvents grpFilters As System.Windows.Forms.GroupBox
+    Friend WithEvents pnlFilters As System.Windows.Forms.Panel
+    Friend WithEvents tblFilters As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tblRecordNumber As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents optRecordNumAll As System.Windows.Forms.RadioButton
+    Friend WithEvents lblRecordNumber As System.Windows.Forms.Label
+    Friend WithEvents optRecordNumGTorLT As System.Windows.Forms.RadioButton
+    Friend WithEvents tblTemperature As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents optTempGTandLT As System.Windows.Forms.RadioButton
+    Friend WithEvents lblTemperature As System.Windows.Forms.Label
+    Friend WithEvents optTempAll As System.Windows.Forms.RadioButton
+    Friend WithEvents optTempGTorLT As System.Windows.Forms.RadioButton
+    Friend WithEvents tblDateRange As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblDateRange As System.Windows.Forms.Label
+    Friend WithEvents optDateRangeAll As System.Windows.Forms.RadioButton
+    Friend WithEvents optDateRange As System.Windows.Forms.RadioButton
+    Friend WithEvents tblStatus As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents cboMotion As System.Windows.Forms.ComboBox
+    Friend WithEvents btnUpdateView As System.Windows.Forms.Button
+    Friend WithEvents tpgTracks As System.Windows.Forms.TabPage
+    Friend WithEvents tpgRoutes As System.Windows.Forms.TabPage
+    Friend WithEvents tpgDates As System.Windows.Forms.TabPage
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents tblTracks As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvTracks As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridView2 As System.Windows.Forms.DataGridView
+    Friend WithEvents LoadTracksTables As System.ComponentModel.BackgroundWorker
+    Friend WithEvents lblTracks As System.Windows.Forms.Label
+    Friend WithEvents UpdateStatusAndFilterWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents UpdateStatusWorker As System.ComponentModel.BackgroundWorker
+    Friend WithEvents dgvTrackSummary As System.Windows.Forms.DataGridView
+    Friend WithEvents tblRoutes As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvRouteSummary As System.Windows.Forms.DataGridView
+    Friend WithEvents dgvRoutes As System.Windows.Forms.DataGridView
+    Friend WithEvents lblRoutes As System.Windows.Forms.Label
+    Friend WithEvents tblDates As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgvDateSummary As System.Windows.Forms.DataGridView
+End Class

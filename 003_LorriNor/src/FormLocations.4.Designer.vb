@@ -1,0 +1,51 @@
+Partial Class FormLocations
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboTempGT As System.Windows.Forms.ComboBox
+    Friend WithEvents nudTempGT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblTempGT As System.Windows.Forms.Label
+    Friend WithEvents cboTempLT As System.Windows.Forms.ComboBox
+    Friend WithEvents nudTempLT As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblTempLT As System.Windows.Forms.Label
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents DateTimePickerFromDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePickerFromTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents DateTimePickerToDate As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePickerToTime As System.Windows.Forms.DateTimePicker
+    Friend WithEvents LoadPhotos As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents chkPhotosOnly As System.Windows.Forms.CheckBox
+    Friend WithEvents tblLocationPhotos As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents picLocationPhotoPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents lblLocationPhotoPreview As System.Windows.Forms.Label
+    Friend WithEvents lstLocationPhotos As System.Windows.Forms.ListBox
+    Friend WithEvents lblLocationPhotos As System.Windows.Forms.Label
+    Friend WithEvents tblTrackLocationPhotos As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblTrackPhotos As System.Windows.Forms.Label
+    Friend WithEvents lblTrackLocationPhotoPreview As System.Windows.Forms.Label
+    Friend WithEvents picTrackLocationPhotoPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents lstTrackLocationPhotos As System.Windows.Forms.ListBox
+    Friend WithEvents tblDateLocationPhotos As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblDateLocationPhotos As System.Windows.Forms.Label
+    Friend WithEvents lblDateLocationPhotoPreview As System.Windows.Forms.Label
+    Friend WithEvents picDateLocationPhotoPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents lstDateLocationPhotos As System.Windows.Forms.ListBox
+    Friend WithEvents tblRouteLocationPhotos As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblRouteLocationPhotos As System.Windows.Forms.Label
+    Friend WithEvents lblRouteLocationPhotoPreview As System.Windows.Forms.Label
+    Friend WithEvents picRouteLocationPhotoPreview As System.Windows.Forms.PictureBox
+    Friend WithEvents lstRouteLocationPhotos As System.Windows.Forms.ListBox
+    Friend WithEvents GeotagPhotos As System.ComponentModel.BackgroundWorker
+    Friend WithEvents tblPhotos As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents btnGeotagPhotos As System.Windows.Forms.Button
+    Friend WithEvents btnBrowsePhotos As System.Windows.Forms.Button
+    Friend WithEvents lblPhotos As System.Windows.Forms.Label
+    Friend WithEvents btnBrowse As System.Windows.Forms.Button
+    Friend WithEvents btnClear As System.Windows.Forms.Button
+    Friend WithEvents tblPhotoDirectory As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txtPhotoDirectory As System.Windows.Forms.LinkLabel
+    Friend WithEvents FlowLayoutPanelTimeZone As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents lblTimeZoneValue As System.Windows.Forms.Label
+    Friend WithEvents btnChangeTimeZone As System.Windows.Forms.Button
+End Class
