@@ -147,6 +147,9 @@ Public MustInherit Class FileFormatKML
         YellowDot = 8
         RedDot = 9
         PurpleCamera = 10
+        Pushpin_Green = 11
+        cone_walking = 12
+        flag = 13
     End Enum
 
     Public Enum KMLLineSytleID As Integer
@@ -352,6 +355,9 @@ Public MustInherit Class FileFormatKML
         header &= PurpleCameraIconActive() & vbCrLf
         header &= PurpleCameraIconInactive() & vbCrLf
         header &= PurpleCameraIconStyleMap() & vbCrLf
+        header &= HrefIconStyles("GreenPushPin", "http://maps.google.com/mapfiles/kml/pushpin/grn-pushpin.png", "<hotSpot x=""20"" y=""2"" xunits=""pixels"" yunits=""pixels""/>")
+        header &= HrefIconStyles("ConeWalking", "http://maps.google.com/mapfiles/kml/shapes/man.png", "")
+        header &= HrefIconStyles("Flag", "http://maps.google.com/mapfiles/kml/shapes/flag.png", "<hotSpot x=""0.5"" y=""0"" xunits=""fraction"" yunits=""fraction""/>")
         Return header
     End Function
 
@@ -921,6 +927,39 @@ Public MustInherit Class FileFormatKML
         style &= "</StyleMap>" & vbCrLf
         Return style
     End Function
+
+    ''' <summary>
+    ''' The active style, the inactive style and the style map of an icon that is one image, named
+    ''' &lt;name&gt;IconActive, &lt;name&gt;IconInactive and &lt;name&gt;IconStyleMap like the others.
+    ''' </summary>
+    Protected Function HrefIconStyles(ByVal name As String, ByVal href As String, ByVal hotSpot As String) As String
+        Dim style As String = ""
+        For Each active As Boolean In New Boolean() {True, False}
+            style &= "<Style id=""" & name & IIf(active, "IconActive", "IconInactive") & """>" & vbCrLf
+            style &= "<IconStyle>" & vbCrLf
+            style &= "<Icon>" & vbCrLf
+            style &= "<href>" & href & "</href>" & vbCrLf
+            style &= "</Icon>" & vbCrLf
+            style &= IIf(hotSpot <> "", hotSpot & vbCrLf, "")
+            style &= "</IconStyle>" & vbCrLf
+            style &= "<LabelStyle>" & vbCrLf
+            style &= "<scale>" & IIf(active, 1, 0) & "</scale>" & vbCrLf
+            style &= "</LabelStyle>" & vbCrLf
+            style &= BalloonStyle() & vbCrLf
+            style &= "</Style>" & vbCrLf & vbCrLf
+        Next
+        style &= "<StyleMap id=""" & name & "IconStyleMap"">" & vbCrLf
+        style &= "<Pair>" & vbCrLf
+        style &= "<key>normal</key>" & vbCrLf
+        style &= "<styleUrl>#" & name & "IconInactive</styleUrl>" & vbCrLf
+        style &= "</Pair>" & vbCrLf
+        style &= "<Pair>" & vbCrLf
+        style &= "<key>highlight</key>" & vbCrLf
+        style &= "<styleUrl>#" & name & "IconActive</styleUrl>" & vbCrLf
+        style &= "</Pair>" & vbCrLf
+        style &= "</StyleMap>" & vbCrLf
+        Return style
+    End Function
 #End Region
 
 #Region "Folder and Line Styles"
@@ -1026,6 +1065,12 @@ Public MustInherit Class FileFormatKML
                 Return "<styleUrl>#YellowPushPinIconStyleMap</styleUrl>"
             Case KMLIconStyleID.PurpleCamera
                 Return "<styleUrl>#PurpleCameraIconStyleMap</styleUrl>"
+            Case KMLIconStyleID.Pushpin_Green
+                Return "<styleUrl>#GreenPushPinIconStyleMap</styleUrl>"
+            Case KMLIconStyleID.cone_walking
+                Return "<styleUrl>#ConeWalkingIconStyleMap</styleUrl>"
+            Case KMLIconStyleID.flag
+                Return "<styleUrl>#FlagIconStyleMap</styleUrl>"
             Case Else
                 Return ""
         End Select

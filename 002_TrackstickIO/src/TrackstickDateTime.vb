@@ -14,7 +14,7 @@ Public Class TrackstickDateTime
 
 
     Public Sub New()
-        pType = TrackstickDateTimeType.RTC_TIME
+        pType = TrackstickDateTimeType.RTC
         pDateTime = New DateTime
         ' New DateTime is DateTime.MinValue, so this offset is a very large positive number.
         dSystemDateTimeDiff = DateDiff(DateInterval.Second, pDateTime, Now)
@@ -54,3 +54,12 @@ Public Class TrackstickDateTime
     End Property
 
 End Class
+
+''' <summary>
+''' The clock a device time was read from: the GPS time signal, the device's real-time clock, or UTC.
+''' </summary>
+Public Enum TrackstickDateTimeType
+    GPS
+    RTC
+    UTC
+End Enum

@@ -550,9 +550,9 @@ Partial Public Class TrackstickLocation
 			' 0.621371 = 8.26).
 			If (Me.Speed = INVALID_SPEED) Then Return ""
 			Select Case Me.eSpeedUnit
-				Case UnitsOfMeasurement.SpeedUnit.Kilometers_per_Hour
+				Case UnitsOfMeasurement.SpeedUnit.KilometersPerHour
 					Return Format(CDbl(Me.Speed), "0") & IIf(IncludeUnitLabel, " kph", "")
-				Case UnitsOfMeasurement.SpeedUnit.Miles_per_Hour
+				Case UnitsOfMeasurement.SpeedUnit.MilesPerHour
 					Return Format(Me.Speed * 0.621371, "0") & IIf(IncludeUnitLabel, " mph", "")
 				Case UnitsOfMeasurement.SpeedUnit.Knots
 					Return Format(Me.Speed * 0.539956803, "0") & IIf(IncludeUnitLabel, " kts", "")

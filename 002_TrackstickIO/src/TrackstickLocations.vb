@@ -470,17 +470,21 @@ Partial Public Class TrackstickLocations
         Return Me.Add(TrackstickBytes, 0)
     End Function
 
-    Public Function Item(ByVal Index As Integer) As TrackstickLocation
-        Return DirectCast(Me.InnerList(Index), TrackstickLocation)
-    End Function
+    Default Public ReadOnly Property Item(ByVal Index As Integer) As TrackstickLocation
+        Get
+            Return DirectCast(Me.InnerList(Index), TrackstickLocation)
+        End Get
+    End Property
 
-    Public Function Item(ByVal location As TrackstickLocation) As TrackstickLocation
-        Dim i As Integer
-        i = Me.InnerList.IndexOf(location)
-        ' For a location not in the list, IndexOf gives -1, and InnerList(-1) throws
-        ' ArgumentOutOfRangeException.
-        Return DirectCast(Me.InnerList(i), TrackstickLocation)
-    End Function
+    Default Public ReadOnly Property Item(ByVal location As TrackstickLocation) As TrackstickLocation
+        Get
+            Dim i As Integer
+            i = Me.InnerList.IndexOf(location)
+            ' For a location not in the list, IndexOf gives -1, and InnerList(-1) throws
+            ' ArgumentOutOfRangeException.
+            Return DirectCast(Me.InnerList(i), TrackstickLocation)
+        End Get
+    End Property
 
     Public Overloads Sub Remove(ByVal location As TrackstickLocation)
 

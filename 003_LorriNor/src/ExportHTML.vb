@@ -525,7 +525,7 @@ Public Class ExportHTML
         Dim alt As String
 
         ' Power-change records show zero speed, course and altitude.
-        If location.PowerChange <> TrackstickLocation.PowerState.Power_Running Then
+        If location.PowerChange <> TrackstickLocation.PowerState.None Then
             speed = "0"
             dir = "0"
             alt = "0"
@@ -541,7 +541,7 @@ Public Class ExportHTML
         iRowNum += 1
 
         'Miscellaneous table starting row
-        If location.PowerChange <> TrackstickLocation.PowerState.Power_Running Then
+        If location.PowerChange <> TrackstickLocation.PowerState.None Then
             'power notice row
             out = c
             ' Power-change rows have no lat/long cell and no double-click handler, and they leave
@@ -554,7 +554,7 @@ Public Class ExportHTML
             out = out & "</tr>" & vbCrLf
         Else
             'normal information row
-            Dim probableLine As Boolean = (location.Duration <= 1) And (location.PowerChange = TrackstickLocation.PowerState.Power_Running)
+            Dim probableLine As Boolean = (location.Duration <= 1) And (location.PowerChange = TrackstickLocation.PowerState.None)
 
             ' A green marker is added on click only for a running record with Duration <= 1. For
             ' longer records the map just pans.
@@ -696,7 +696,7 @@ Public Class ExportHTML
         For i = 0 To srchlocations.Count - 1
             Dim l As TrackstickLocation = srchlocations.Item(i)
             ' Only stops whose PowerChange is Power_Running get a marker.
-            If l.PowerChange = TrackstickLocation.PowerState.Power_Running Then
+            If l.PowerChange = TrackstickLocation.PowerState.None Then
                 mm = DatePart(DateInterval.Month, l.DateTime)
                 dd = DatePart(DateInterval.Day, l.DateTime)
                 yy = Right(DatePart(DateInterval.Year, l.DateTime), 2)
@@ -706,7 +706,7 @@ Public Class ExportHTML
 
                 rec = l.RecordNumber
 
-                If l.PowerChange <> TrackstickLocation.PowerState.Power_Running Then
+                If l.PowerChange <> TrackstickLocation.PowerState.None Then
                     spd = "0"
                     dir = "0"
                     alt = "0"

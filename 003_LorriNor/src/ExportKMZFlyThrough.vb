@@ -197,7 +197,7 @@ Public Class ExportKMZFlyThrough
 
         ' Build the table of location properites
         strTable &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbNewLine
-        If (location.PowerChange = TrackstickLocation.PowerState.ON_) Then
+        If (location.PowerChange = TrackstickLocation.PowerState.None) Then
             ' Add the latitude and longitue to the table
             strTable &= "<TR>" & vbNewLine
             strTable &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbNewLine
@@ -259,7 +259,7 @@ Public Class ExportKMZFlyThrough
         strDescription &= "<description><![CDATA[" & strTable & "]]></description>" & vbNewLine
 
         ' Use the moving or stopped icon
-        If (location.Duration <= 1 And location.PowerChange = TrackstickLocation.PowerState.ON_) Then
+        If (location.Duration <= 1 And location.PowerChange = TrackstickLocation.PowerState.None) Then
             If (location.GPSFix = False) Then
                 strDescription &= GetIconStyleID(IconMovingNoFix) & vbNewLine
             Else
@@ -274,7 +274,7 @@ Public Class ExportKMZFlyThrough
         End If
 
         ' Add the LookAt and Point only if there is a valid latitude and longitude position
-        If (location.PowerChange = TrackstickLocation.PowerState.ON_) Then
+        If (location.PowerChange = TrackstickLocation.PowerState.None) Then
             strDescription &= "<LookAt>" & vbNewLine
             strDescription &= "<longitude>" & location.Longitude & "</longitude>" & vbNewLine
             strDescription &= "<latitude>" & location.Latitude & "</latitude>" & vbNewLine
@@ -385,7 +385,7 @@ Public Class ExportKMZFlyThrough
 
             ' Build the table of location properites
             strTable &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbNewLine
-            If (location.PowerChange = TrackstickLocation.PowerState.ON_) Then
+            If (location.PowerChange = TrackstickLocation.PowerState.None) Then
                 ' Add the latitude and longitue to the table
                 strTable &= "<TR>" & vbNewLine
                 strTable &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbNewLine
@@ -459,7 +459,7 @@ Public Class ExportKMZFlyThrough
             End If
 
             ' Add the LookAt and Point only if there is a valid latitude and longitude position
-            If (location.PowerChange = TrackstickLocation.PowerState.ON_) Then
+            If (location.PowerChange = TrackstickLocation.PowerState.None) Then
                 strDescription &= "<LookAt>" & vbNewLine
                 strDescription &= "<longitude>" & location.Longitude & "</longitude>" & vbNewLine
                 strDescription &= "<latitude>" & location.Latitude & "</latitude>" & vbNewLine
@@ -532,7 +532,7 @@ Public Class ExportKMZFlyThrough
 
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
 
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
         FileStreamWriter.WriteLine(strFolder)
 
@@ -635,7 +635,7 @@ Public Class ExportKMZFlyThrough
         strFolder &= "<Folder>" & vbNewLine
         strFolder &= "<name>" & IIf(DeviceName <> "", DeviceName, "Locations") & "</name>" & vbNewLine
         strFolder &= "<open>1</open>" & vbNewLine
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.LOCATIONS) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Radio) & vbNewLine
 
         FileStreamWriter.WriteLine(strFolder)
 
@@ -657,7 +657,7 @@ Public Class ExportKMZFlyThrough
         ' The following single tag then closes the device folder.
         strFolder &= "<Folder>" & vbNewLine
         strFolder &= "<open>1</open>" & vbNewLine
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
         FileStreamWriter.WriteLine(strFolder)
 
@@ -995,7 +995,7 @@ Public Class ExportKMZFlyThrough
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
 
         ' Add the style reference if we need to
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
         '-------------------------------------------------------------------------------
         ' Write the Starting tags
@@ -1016,7 +1016,7 @@ Public Class ExportKMZFlyThrough
         strFolder &= "<name>Locations</name>" & vbNewLine
         strFolder &= "<open>1</open>" & vbNewLine
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.LOCATIONS) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Radio) & vbNewLine
 
         strFolder &= "<Folder>" & vbNewLine
         strFolder &= "<name>All</name>" & vbNewLine
@@ -1032,7 +1032,7 @@ Public Class ExportKMZFlyThrough
         '-------------------------------------------------------------------------------
         ' Write the All locations
         '-------------------------------------------------------------------------------
-        WriteLocations(locations, "", "", FileFormatKML.KMLFolderStyleID.NORMAL, True, Visible)
+        WriteLocations(locations, "", "", FileFormatKML.KMLFolderStyleID.Check, True, Visible)
         '-------------------------------------------------------------------------------
 
 
@@ -1056,7 +1056,7 @@ Public Class ExportKMZFlyThrough
 
         FileStreamWriter.Write(strFolder)
 
-        WriteLocations(locationsStops, "", "", FileFormatKML.KMLFolderStyleID.NORMAL, True, False)
+        WriteLocations(locationsStops, "", "", FileFormatKML.KMLFolderStyleID.Check, True, False)
         '-------------------------------------------------------------------------------
 
 
@@ -1127,7 +1127,7 @@ Public Class ExportKMZFlyThrough
 
             strFolder &= "<open>" & IIf(Open, 1, 0) & "</open>" & vbNewLine
             strFolder &= "<visibility>" & "1" & "</visibility>" & vbNewLine
-            strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.LOCATIONS) & vbNewLine
+            strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Radio) & vbNewLine
 
             FileStreamWriter.WriteLine(strFolder)
 
@@ -1149,7 +1149,7 @@ Public Class ExportKMZFlyThrough
             strFolder &= "<name>All Tracks</name>" & vbNewLine
             strFolder &= "<open>0</open>" & vbNewLine
             strFolder &= "<visibility>" & "0" & "</visibility>" & vbNewLine
-            strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+            strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
             FileStreamWriter.WriteLine(strFolder)
             ' The per-track folders are written with Visible False, so tracks start hidden
             ' under All Tracks.
@@ -1202,7 +1202,7 @@ Public Class ExportKMZFlyThrough
         strFolder &= "<description>" & CStr(tracks.Count) & IIf(tracks.Count = 1, " track", " tracks") & "</description>" & vbNewLine
         strFolder &= "<open>" & IIf(Open, 1, 0) & "</open>" & vbNewLine
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
 
         FileStreamWriter.WriteLine(strFolder)
@@ -1253,7 +1253,7 @@ Public Class ExportKMZFlyThrough
         strFolder = strFolder & "<name>Routes</name>" & vbNewLine
         strFolder = strFolder & "<description>" & CStr(routes.Count) & IIf(routes.Count = 1, " route", " routes") & "</description>" & vbNewLine
         strFolder = strFolder & "<open>" & IIf(Open, 1, 0) & "</open>" & vbNewLine
-        strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
 
         FileStreamWriter.WriteLine(strFolder)
@@ -1305,7 +1305,7 @@ Public Class ExportKMZFlyThrough
         strFolder = strFolder & "<name>Dates</name>" & vbNewLine
         strFolder = strFolder & "<description>" & CStr(locations.Length) & IIf(locations.Length = 1, " date", " dates") & "</description>" & vbNewLine
         strFolder = strFolder & "<open>" & IIf(Open, 1, 0) & "</open>" & vbNewLine
-        strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+        strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
 
         FileStreamWriter.WriteLine(strFolder)
@@ -1323,7 +1323,7 @@ Public Class ExportKMZFlyThrough
                 strFolder = "<Folder>" & vbNewLine
                 strFolder = strFolder & "<name>" & strFolderName & "</name>" & vbNewLine
                 strFolder = strFolder & "<open>0</open>" & vbNewLine
-                strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.NORMAL) & vbNewLine
+                strFolder = strFolder & GetFolderStyleID(FileFormatKML.KMLFolderStyleID.Check) & vbNewLine
 
                 FileStreamWriter.WriteLine(strFolder)
 
@@ -1405,7 +1405,7 @@ Public Class ExportKMZFlyThrough
             strFolder &= "<name>" & Name & "</name>" & vbNewLine
         End If
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
-        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.CONNECTED_SEGMENTS) & vbNewLine
+        strFolder &= GetFolderStyleID(FileFormatKML.KMLFolderStyleID.CheckHideChildren) & vbNewLine
         If (Trim(Description) <> "") Then
             strFolder &= "<description><![CDATA[" & Description & "]]></description>" & vbNewLine
         End If
@@ -1440,7 +1440,7 @@ Public Class ExportKMZFlyThrough
         strFolder &= "<Placemark>" & vbNewLine
 
         strFolder &= "<visibility>" & IIf(Visible, 1, 0) & "</visibility>" & vbNewLine
-        strFolder &= IIf(TransparentLine = True, GetLineStyleID(FileFormatKML.KMLLineSytleID.PATH_SEGMENTS_CLEAR), GetLineStyleID(FileFormatKML.KMLLineSytleID.PATH_SEGMENTS)) & vbNewLine
+        strFolder &= IIf(TransparentLine = True, GetLineStyleID(FileFormatKML.KMLLineSytleID.Invisible), GetLineStyleID(FileFormatKML.KMLLineSytleID.RedLine)) & vbNewLine
 
         strFolder &= "<LineString>" & vbNewLine
         If (FormPreferences.ClampAltitudes = False) Then

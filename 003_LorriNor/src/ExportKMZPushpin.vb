@@ -103,7 +103,7 @@ Public Class ExportKMZPushpin
             folder &= "<description><![CDATA[" & Description & "]]></description>" & vbCrLf
         End If
         folder &= "<visibility>" & IIf(Visible = True, 1, 0) & "</visibility>" & vbCrLf
-        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Uncategorized) & vbCrLf
+        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
         FileStreamWriter.WriteLine(folder)
 
         'Start the no-category folder
@@ -117,7 +117,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.Write(folder)
 
         'Write the locations to this folder
-        WriteLocations(locations, "", "", ElbeVex.FileFormatKML.KMLFolderStyleID.Track, True, Visible)
+        WriteLocations(locations, "", "", ElbeVex.FileFormatKML.KMLFolderStyleID.Check, True, Visible)
 
         'End the no-category folder.
         folder = "</Folder>" & vbCrLf
@@ -138,7 +138,7 @@ Public Class ExportKMZPushpin
 
         ' Passing False keeps stop placemarks hidden regardless of the caller's Visible flag,
         ' matching the folder's visibility of 0.
-        WriteLocations(stops, "", "", ElbeVex.FileFormatKML.KMLFolderStyleID.Track, True, False)
+        WriteLocations(stops, "", "", ElbeVex.FileFormatKML.KMLFolderStyleID.Check, True, False)
 
         folder = "</Folder>" & vbCrLf
         FileStreamWriter.Write(folder)
@@ -165,7 +165,7 @@ Public Class ExportKMZPushpin
         End If
         folder &= "<open>" & IIf(Open = True, 1, 0) & "</open>" & vbCrLf
         folder &= "<visibility>" & IIf(Visible = True, 1, 0) & "</visibility>" & vbCrLf
-        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
         FileStreamWriter.WriteLine(folder)
 
         'Add all tracks...
@@ -177,7 +177,7 @@ Public Class ExportKMZPushpin
             folder &= "<name>" & item & "</name>" & vbCrLf
             folder &= "<open>" & 0 & "</open>" & vbCrLf
             folder &= "<visibility>" & IIf(Visible = True, 1, 0) & "</visibility>" & vbCrLf
-            folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+            folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
             FileStreamWriter.WriteLine(folder)
 
             Dim PhotoCount As Object = track.GetPhotoNames.Count
@@ -209,7 +209,7 @@ Public Class ExportKMZPushpin
         folder &= "<Folder>" & vbCrLf
         folder &= "<name>" & "Routes" & "</name>" & vbCrLf
         folder &= "<open>" & IIf(Open = True, 1, 0) & "</open>" & vbCrLf
-        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
         FileStreamWriter.WriteLine(folder)
 
         'Add all routes...
@@ -221,7 +221,7 @@ Public Class ExportKMZPushpin
             ' Route folders are always visible, and the Routes folder itself has no visibility
             ' element. Unlike tracks, no Visible flag is passed through.
             folder &= "<visibility>" & 1 & "</visibility>" & vbCrLf
-            folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+            folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
             FileStreamWriter.WriteLine(folder)
 
             Dim PhotoCount As Object = route.GetPhotoNames.Count
@@ -261,7 +261,7 @@ Public Class ExportKMZPushpin
         folder &= "<open>" & IIf(Open = True, 1, 0) & "</open>" & vbCrLf
 
         'Write the style used for the dates folder
-        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+        folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
         FileStreamWriter.WriteLine(folder)
 
         For i As Integer = 0 To locations.Length - 1
@@ -283,7 +283,7 @@ Public Class ExportKMZPushpin
                 folder &= "<visibility>1</visibility>" & vbCrLf
 
                 'Write the style used for the date
-                folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Track) & vbCrLf
+                folder &= GetFolderStyleID(ElbeVex.FileFormatKML.KMLFolderStyleID.Check) & vbCrLf
                 FileStreamWriter.WriteLine(folder)
 
                 'Add all locations on that date to the Date folder...
@@ -327,7 +327,7 @@ Public Class ExportKMZPushpin
         description &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbCrLf
         ' Unpowered locations leave out the position, altitude, course, fix and signal rows.
         ' Temperature below is still shown for them.
-        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.Powered Then
+        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
             description &= "<TR>" & vbCrLf
             description &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbCrLf
             description &= "<TD><nobr>" & location.GetLatitude & "</nobr></TD>" & vbCrLf
@@ -386,7 +386,7 @@ Public Class ExportKMZPushpin
         placemark &= "<description><![CDATA[" & description & "]]></description>" & vbCrLf
 
         'Mark the stopped vehicle
-        If location.Duration <= 1 And location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.Powered Then
+        If location.Duration <= 1 And location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
             If location.GPSFix = False Then
                 placemark &= GetIconStyleID(IconMovingNoFix) & vbCrLf
             Else
@@ -401,7 +401,7 @@ Public Class ExportKMZPushpin
         End If
 
         'Write the XY coordinates to the placemark
-        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.Powered Then
+        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
             placemark &= "<LookAt>" & vbCrLf
             placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
             placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf
@@ -495,7 +495,7 @@ Public Class ExportKMZPushpin
 
             'Coordinates
             details &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbCrLf
-            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.Powered Then
+            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
                 details &= "<TR>" & vbCrLf
                 details &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbCrLf
                 details &= "<TD><nobr>" & location.GetLatitude & "</nobr></TD>" & vbCrLf
@@ -567,7 +567,7 @@ Public Class ExportKMZPushpin
             End If
 
             'Write the XY coordinates to the placemark
-            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.Powered Then
+            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
                 placemark &= "<LookAt>" & vbCrLf
                 placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
                 placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf

@@ -194,7 +194,7 @@ Public Class ExportRTF
         'If this is a location without a position
         '(Location for Power On and Time set do not contain a position parameters)
         '-----------------------------------------------------------------
-        If location.PowerChange <> TrackstickLocation.PowerState.TimeSet Then
+        If location.PowerChange <> TrackstickLocation.PowerState.None Then
 
             '1st the record number and date
             strReturn &= "Record " & location.RecordNumber & "\par" & vbNewLine
