@@ -1,4 +1,4 @@
-Public Class CalmerenLocationsFilter
+Public Class TrackstickLocationsFilter
     Dim bDirty As Boolean
     Dim bDateRangeAllChecked As Boolean
     Dim bDateRangeChecked As Boolean
@@ -553,7 +553,7 @@ Public Class CalmerenLocationsFilter
     ''' Copies the data extremes from the loaded locations and leaves the user's choices and the
     ''' Dirty flag untouched. Passing Nothing throws on the first member access.
     ''' </summary>
-    Public Sub SetMinMax(ByVal locations As Calmeren_IO.CalmerenLocations)
+    Public Sub SetMinMax(ByVal locations As Trackstick_IO.TrackstickLocations)
         MinDate = locations.MinDate
         MaxDate = locations.MaxDate
         MaxSpeed = locations.MaxSpeed

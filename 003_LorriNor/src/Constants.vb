@@ -1,4 +1,4 @@
-Imports Calmeren_IO.UnitsOfMeasurement
+Imports Trackstick_IO.UnitsOfMeasurement
 
 Module Constants
 
@@ -38,7 +38,7 @@ Module Constants
     ''' flag come from the caller, not from FormPreferences. Keep this in step with the tracks
     ''' overload below.
     ''' </summary>
-    Public Sub ApplyPreferences(ByVal locations As Calmeren_IO.CalmerenLocations, _
+    Public Sub ApplyPreferences(ByVal locations As Trackstick_IO.TrackstickLocations, _
                          ByVal UTCOffset As TimeSpan, _
                          ByVal AutoAdjustForDaylightSavings As Boolean)
         locations.DateFormat = FormPreferences.DateFormat
@@ -58,7 +58,7 @@ Module Constants
     ''' Tracks counterpart of the locations overload above. Both must set the same fields, or the
     ''' two exports will format data differently.
     ''' </summary>
-    Public Sub ApplyPreferences(ByVal tracks As Calmeren_IO.CalmerenTracks, _
+    Public Sub ApplyPreferences(ByVal tracks As Trackstick_IO.TrackstickTracks, _
                          ByVal UTCOffset As TimeSpan, _
                          ByVal AutoAdjustForDaylightSavings As Boolean)
         tracks.DateFormat = FormPreferences.DateFormat

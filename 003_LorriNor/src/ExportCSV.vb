@@ -1,20 +1,20 @@
-Imports Calmeren_IO
-Imports Calmeren_IO.UnitsOfMeasurement
+Imports Trackstick_IO
+Imports Trackstick_IO.UnitsOfMeasurement
 
 Public Class ExportCSV : Inherits ExportMarkupLanguage
 
     Private bIncludeTemps As Boolean
     Private bSplitDateTime As Boolean
 
-    Private eSpeedUnit As Calmeren_IO.UnitsOfMeasurement.SpeedUnit
-    Private eAltitudeUnit As Calmeren_IO.UnitsOfMeasurement.AltitudeUnit
-    Private eTempUnit As Calmeren_IO.UnitsOfMeasurement.TemperatureUnit
+    Private eSpeedUnit As Trackstick_IO.UnitsOfMeasurement.SpeedUnit
+    Private eAltitudeUnit As Trackstick_IO.UnitsOfMeasurement.AltitudeUnit
+    Private eTempUnit As Trackstick_IO.UnitsOfMeasurement.TemperatureUnit
 
     ''' <summary>
     ''' Only this constructor sets bSplitDateTime. Every other export writes date and time in one
     ''' column.
     ''' </summary>
-    Public Sub New(ByVal locations As CalmerenLocations, ByVal SplitDateTime As Boolean)
+    Public Sub New(ByVal locations As TrackstickLocations, ByVal SplitDateTime As Boolean)
         MyBase.New(locations, False)
         bIncludeTemps = locations.HasTemperature
         bSplitDateTime = SplitDateTime
@@ -23,7 +23,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         eTempUnit = locations.TemperatureUnit
     End Sub
 
-    Public Sub New(ByVal tracks As CalmerenTracks)
+    Public Sub New(ByVal tracks As TrackstickTracks)
         MyBase.New(tracks, False)
         ' Needs at least one track. The temperature column is decided by the first track alone.
         bIncludeTemps = tracks(0).HasTemperature
@@ -32,7 +32,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         eTempUnit = tracks.TemperatureUnit
     End Sub
 
-    Public Sub New(ByVal routes As CalmerenRoutes)
+    Public Sub New(ByVal routes As TrackstickRoutes)
         MyBase.New(routes, False)
         ' Needs at least one route. The temperature column is decided by the first route alone.
         bIncludeTemps = routes(0).HasTemperature
@@ -41,7 +41,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         eTempUnit = routes.TemperatureUnit
     End Sub
 
-    Public Sub New(ByVal route As CalmerenRoute)
+    Public Sub New(ByVal route As TrackstickRoute)
         MyBase.New(route, False)
         bIncludeTemps = route.HasTemperature
         eSpeedUnit = route.SpeedUnit
@@ -49,7 +49,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         eTempUnit = route.TemperatureUnit
     End Sub
 
-    Public Sub New(ByVal locations() As CalmerenLocations)
+    Public Sub New(ByVal locations() As TrackstickLocations)
         MyBase.New(locations, False)
         ' Needs a non-empty array. Units and the temperature column are all taken from the first
         ' element.
@@ -151,8 +151,8 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
     ''' Needs a non-empty list for the day. Duration and distance come from the day's tracks, not
     ''' from the raw records.
     ''' </summary>
-    Protected Overrides Sub WriteDate(ByVal locations As CalmerenLocations, ByVal DateString As String)
-        Dim tracks As CalmerenTracks = locations.GetTracks(False)
+    Protected Overrides Sub WriteDate(ByVal locations As TrackstickLocations, ByVal DateString As String)
+        Dim tracks As TrackstickTracks = locations.GetTracks(False)
         Dim csv As String
         csv = ""
         csv &= DateString & ","
@@ -173,7 +173,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         FileStreamWriter.WriteLine(csv)
     End Sub
 
-    Protected Overrides Sub WriteLocation(ByVal location As CalmerenLocation)
+    Protected Overrides Sub WriteLocation(ByVal location As TrackstickLocation)
         Dim csv As String
         csv = ""
 
@@ -187,7 +187,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
 
         ' Power-change records have no position. Empty fields keep Status and Name under their
         ' headings, including the optional Temp column.
-        If location.PowerChange <> CalmerenLocation.PowerState.NONE Then
+        If location.PowerChange <> TrackstickLocation.PowerState.NONE Then
             csv &= ","
             csv &= ","
             csv &= ","
@@ -208,7 +208,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
             If bIncludeTemps Then
                 ' Readings outside MIN_TEMP..MAX_TEMP are written as an empty field, so the Temp
                 ' column keeps its place.
-                If location.Temperature >= CalmerenLocation.MIN_TEMP And location.Temperature <= CalmerenLocation.MAX_TEMP Then
+                If location.Temperature >= TrackstickLocation.MIN_TEMP And location.Temperature <= TrackstickLocation.MAX_TEMP Then
                     csv &= location.GetTemperature(False) & ","
                 Else
                     csv &= ","
@@ -231,7 +231,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         FileStreamWriter.WriteLine(csv)
     End Sub
 
-    Protected Overrides Sub WriteRoute(ByVal route As CalmerenRoute, ByVal RouteNumber As Integer)
+    Protected Overrides Sub WriteRoute(ByVal route As TrackstickRoute, ByVal RouteNumber As Integer)
         Dim csv As String
         csv = ""
         csv &= CStr(RouteNumber) & ","
@@ -254,7 +254,7 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
         FileStreamWriter.WriteLine(csv)
     End Sub
 
-    Protected Overrides Sub WriteTrack(ByVal track As CalmerenTrack, ByVal TrackNumber As Integer)
+    Protected Overrides Sub WriteTrack(ByVal track As TrackstickTrack, ByVal TrackNumber As Integer)
         Dim csv As String
         csv = ""
         ' TrackNumber comes from the caller, so numbering follows the caller's order rather than

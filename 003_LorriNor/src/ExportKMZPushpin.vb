@@ -2,7 +2,7 @@ Public Class ExportKMZPushpin
     Inherits ExportKMZFlyThrough
 
 #Region "Constructors"
-    Public Sub New(ByVal locations As Calmeren_IO.CalmerenLocations, _
+    Public Sub New(ByVal locations As Trackstick_IO.TrackstickLocations, _
                    ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(locations, False, PhotoResizePixels, PhotoCourseVisible)
         ' This is set after MyBase.New so it overrides the base value. With it False,
@@ -11,28 +11,28 @@ Public Class ExportKMZPushpin
         SetIcons()
     End Sub
 
-    Public Sub New(ByVal tracks As Calmeren_IO.CalmerenTracks, _
+    Public Sub New(ByVal tracks As Trackstick_IO.TrackstickTracks, _
                    ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(tracks, False, PhotoResizePixels, PhotoCourseVisible)
         bTimestamp = False
         SetIcons()
     End Sub
 
-    Public Sub New(ByVal routes As Calmeren_IO.CalmerenRoutes, _
+    Public Sub New(ByVal routes As Trackstick_IO.TrackstickRoutes, _
                    ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(routes, False, PhotoResizePixels, PhotoCourseVisible)
         bTimestamp = False
         SetIcons()
     End Sub
 
-    Public Sub New(ByVal route As Calmeren_IO.CalmerenRoute, _
+    Public Sub New(ByVal route As Trackstick_IO.TrackstickRoute, _
                    ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(route, False, PhotoResizePixels, PhotoCourseVisible)
         bTimestamp = False
         SetIcons()
     End Sub
 
-    Public Sub New(ByVal locations() As Calmeren_IO.CalmerenLocations, _
+    Public Sub New(ByVal locations() As Trackstick_IO.TrackstickLocations, _
                    ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(locations, False, PhotoResizePixels, PhotoCourseVisible)
         bTimestamp = False
@@ -60,8 +60,8 @@ Public Class ExportKMZPushpin
     Protected Overrides Sub FileWriteLocations()
         'Write all the DataSource points of interest to the file.
 
-        If TypeOf DataSource Is Calmeren_IO.CalmerenLocations Then
-            Dim locations As Calmeren_IO.CalmerenLocations = DataSource
+        If TypeOf DataSource Is Trackstick_IO.TrackstickLocations Then
+            Dim locations As Trackstick_IO.TrackstickLocations = DataSource
 
             Dim PhotoCount As Object = locations.GetPhotoNames.Count
             If PhotoCount > 0 Then
@@ -72,13 +72,13 @@ Public Class ExportKMZPushpin
                                   IIf(PhotoCount = 1, "", "s"), True, True)
             End If
             WriteLocationsFolder(locations, "Locations", "", True, True)
-        ElseIf TypeOf DataSource Is Calmeren_IO.CalmerenRoutes Then
-            Dim routes As Calmeren_IO.CalmerenRoutes = DataSource
+        ElseIf TypeOf DataSource Is Trackstick_IO.TrackstickRoutes Then
+            Dim routes As Trackstick_IO.TrackstickRoutes = DataSource
             WriteRoutesFolder(routes, True)
-        ElseIf TypeOf DataSource Is Calmeren_IO.CalmerenTracks Then
-            Dim tracks As Calmeren_IO.CalmerenTracks = DataSource
+        ElseIf TypeOf DataSource Is Trackstick_IO.TrackstickTracks Then
+            Dim tracks As Trackstick_IO.TrackstickTracks = DataSource
             WriteTracksFolder(tracks, "Tracks", True, True)
-        ElseIf TypeOf DataSource Is Calmeren_IO.CalmerenLocations() Then
+        ElseIf TypeOf DataSource Is Trackstick_IO.TrackstickLocations() Then
             WriteDatesFolder(DataSource, True)
         End If
     End Sub
@@ -87,7 +87,7 @@ Public Class ExportKMZPushpin
     ''' The outer folder holds a collapsed "All" folder with every location and a "Stops" folder
     ''' that is always hidden. Name and Description are each left out when blank or whitespace-only.
     ''' </summary>
-    Protected Overrides Sub WriteLocationsFolder(ByVal locations As Calmeren_IO.CalmerenLocations, _
+    Protected Overrides Sub WriteLocationsFolder(ByVal locations As Trackstick_IO.TrackstickLocations, _
                                                  ByVal Name As String, _
                                                  ByVal Description As String, _
                                                  ByVal Open As Boolean, _
@@ -125,7 +125,7 @@ Public Class ExportKMZPushpin
 
         'Write the stops
         folder = ""
-        Dim stops As Calmeren_IO.CalmerenLocations = locations.GetStops
+        Dim stops As Trackstick_IO.TrackstickLocations = locations.GetStops
 
         folder &= "<Folder>" & vbCrLf
         folder &= "<name>" & "Stops" & "</name>" & vbCrLf
@@ -149,7 +149,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
     End Sub
 
-    Protected Overrides Sub WriteTracksFolder(ByVal tracks As Calmeren_IO.CalmerenTracks, _
+    Protected Overrides Sub WriteTracksFolder(ByVal tracks As Trackstick_IO.TrackstickTracks, _
                                               ByVal name As String, _
                                               ByVal Open As Boolean, _
                                               ByVal Visible As Boolean)
@@ -169,7 +169,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
 
         'Add all tracks...
-        For Each track As Calmeren_IO.CalmerenTrack In tracks
+        For Each track As Trackstick_IO.TrackstickTrack In tracks
             ' Tracks are numbered from 1 in enumeration order, so the names shift if the
             ' collection order changes.
             item = "Track " & i
@@ -198,7 +198,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
     End Sub
 
-    Protected Overrides Sub WriteRoutesFolder(ByVal routes As Calmeren_IO.CalmerenRoutes, _
+    Protected Overrides Sub WriteRoutesFolder(ByVal routes As Trackstick_IO.TrackstickRoutes, _
                                               ByVal Open As Boolean)
         Dim folder As String = ""
         Dim item As String = ""
@@ -213,7 +213,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
 
         'Add all routes...
-        For Each route As Calmeren_IO.CalmerenRoute In routes
+        For Each route As Trackstick_IO.TrackstickRoute In routes
             item = "Route " & i
             folder = "<Folder>" & vbCrLf
             folder &= "<name>" & item & "</name>" & vbCrLf
@@ -241,7 +241,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
     End Sub
 
-    Protected Overrides Sub WriteDatesFolder(ByVal locations() As Calmeren_IO.CalmerenLocations, _
+    Protected Overrides Sub WriteDatesFolder(ByVal locations() As Trackstick_IO.TrackstickLocations, _
                                       ByVal Open As Boolean)
         'Write the locations based on the actual DateTime in the file
         'Need to sort locations by day, and create a folder for each day.
@@ -268,7 +268,7 @@ Public Class ExportKMZPushpin
             ' Empty day groups are skipped entirely, so no empty date folder is written.
             If locations(i).Count > 0 Then
                 'Use the first location's date as the folder name for the day
-                date_string = CType(locations(i), Calmeren_IO.CalmerenLocations).Item(0).GetDate
+                date_string = CType(locations(i), Trackstick_IO.TrackstickLocations).Item(0).GetDate
 
                 'Start the date folder
                 folder = "<Folder>" & vbCrLf
@@ -307,7 +307,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(folder)
     End Sub
 
-    Protected Overrides Sub WritePlacemark(ByVal location As Calmeren_IO.CalmerenLocation, _
+    Protected Overrides Sub WritePlacemark(ByVal location As Trackstick_IO.TrackstickLocation, _
                                            ByVal visible As Boolean)
         Dim placemark As String = ""
         Dim details As String = ""
@@ -327,7 +327,7 @@ Public Class ExportKMZPushpin
         description &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbCrLf
         ' Unpowered locations leave out the position, altitude, course, fix and signal rows.
         ' Temperature below is still shown for them.
-        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
+        If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
             description &= "<TR>" & vbCrLf
             description &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbCrLf
             description &= "<TD><nobr>" & location.GetLatitude & "</nobr></TD>" & vbCrLf
@@ -339,7 +339,7 @@ Public Class ExportKMZPushpin
             description &= "</TR>" & vbCrLf
 
             'Altitude
-            If location.Altitude <> Calmeren_IO.CalmerenLocation.INVALID_ALTITUDE Then
+            If location.Altitude <> Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
                 description &= "<TR>" & vbCrLf
                 description &= "<TD align=""right""><nobr>Altitude:</nobr></TD>" & vbCrLf
                 description &= "<TD><nobr>" & location.GetAltitude(True) & "</nobr></TD>" & vbCrLf
@@ -347,8 +347,8 @@ Public Class ExportKMZPushpin
             End If
 
             'Course
-            If location.Course <> Calmeren_IO.CalmerenLocation.INVALID_COURSE AndAlso _
-               FormPreferences.CourseUnit = Calmeren_IO.UnitsOfMeasurement.CourseUnit.Degrees Then
+            If location.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE AndAlso _
+               FormPreferences.CourseUnit = Trackstick_IO.UnitsOfMeasurement.CourseUnit.Degrees Then
                 description &= "<TR>" & vbCrLf
                 description &= "<TD align=""right""><nobr>Course:</nobr></TD>" & vbCrLf
                 description &= "<TD><nobr>" & location.Course & "</nobr></TD>" & vbCrLf
@@ -364,7 +364,7 @@ Public Class ExportKMZPushpin
             End If
 
             'Signal
-            If location.Signal <> Calmeren_IO.CalmerenLocation.INVALID_SIGNAL Then
+            If location.Signal <> Trackstick_IO.TrackstickLocation.INVALID_SIGNAL Then
                 description &= "<TR>" & vbCrLf
                 description &= "<TD align=""right""><nobr>Signal:</nobr></TD>" & vbCrLf
                 description &= "<TD><nobr>" & location.Signal & "</nobr></TD>" & vbCrLf
@@ -373,8 +373,8 @@ Public Class ExportKMZPushpin
         End If
 
         'Temperature
-        If location.Temperature >= Calmeren_IO.CalmerenLocation.MIN_TEMP And _
-           location.Temperature <= Calmeren_IO.CalmerenLocation.MAX_TEMP Then
+        If location.Temperature >= Trackstick_IO.TrackstickLocation.MIN_TEMP And _
+           location.Temperature <= Trackstick_IO.TrackstickLocation.MAX_TEMP Then
             description &= "<TR>" & vbCrLf
             description &= "<TD align=""right""><nobr>Temperature:</nobr></TD>" & vbCrLf
             description &= "<TD><nobr>" & location.GetTemperature(True) & "</nobr></TD>" & vbCrLf
@@ -386,7 +386,7 @@ Public Class ExportKMZPushpin
         placemark &= "<description><![CDATA[" & description & "]]></description>" & vbCrLf
 
         'Mark the stopped vehicle
-        If location.Duration <= 1 And location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
+        If location.Duration <= 1 And location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
             If location.GPSFix = False Then
                 placemark &= GetIconStyleID(IconMovingNoFix) & vbCrLf
             Else
@@ -401,7 +401,7 @@ Public Class ExportKMZPushpin
         End If
 
         'Write the XY coordinates to the placemark
-        If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
+        If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
             placemark &= "<LookAt>" & vbCrLf
             placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
             placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf
@@ -441,7 +441,7 @@ Public Class ExportKMZPushpin
         FileStreamWriter.WriteLine(placemark)
     End Sub
 
-    Protected Overrides Sub WritePhotos(ByVal location As Calmeren_IO.CalmerenLocation, _
+    Protected Overrides Sub WritePhotos(ByVal location As Trackstick_IO.TrackstickLocation, _
                                         ByVal visible As Boolean)
         Dim placemark As String = ""
         Dim details As String = ""
@@ -495,7 +495,7 @@ Public Class ExportKMZPushpin
 
             'Coordinates
             details &= "<br><TABLE border=""0"" cellspacing=""0"" cellpadding=""0"">" & vbCrLf
-            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
+            If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
                 details &= "<TR>" & vbCrLf
                 details &= "<TD align=""right""><nobr>Latitude:</nobr></TD>" & vbCrLf
                 details &= "<TD><nobr>" & location.GetLatitude & "</nobr></TD>" & vbCrLf
@@ -507,7 +507,7 @@ Public Class ExportKMZPushpin
                 details &= "</TR>" & vbCrLf
 
                 'Altitude
-                If location.Altitude <> Calmeren_IO.CalmerenLocation.INVALID_ALTITUDE Then
+                If location.Altitude <> Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
                     details &= "<TR>" & vbCrLf
                     details &= "<TD align=""right""><nobr>Altitude:</nobr></TD>" & vbCrLf
                     details &= "<TD><nobr>" & location.GetAltitude(True) & "</nobr></TD>" & vbCrLf
@@ -515,7 +515,7 @@ Public Class ExportKMZPushpin
                 End If
 
                 'Course
-                If bPhotoCourseVisible AndAlso location.Course <> Calmeren_IO.CalmerenLocation.INVALID_COURSE Then
+                If bPhotoCourseVisible AndAlso location.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE Then
                     details &= "<TR>" & vbCrLf
                     details &= "<TD align=""right""><nobr>Course:</nobr></TD>" & vbCrLf
                     details &= "<TD><nobr>" & location.GetCourse & "</nobr></TD>" & vbCrLf
@@ -531,7 +531,7 @@ Public Class ExportKMZPushpin
                 End If
 
                 'Signal
-                If location.Signal <> Calmeren_IO.CalmerenLocation.INVALID_SIGNAL Then
+                If location.Signal <> Trackstick_IO.TrackstickLocation.INVALID_SIGNAL Then
                     details &= "<TR>" & vbCrLf
                     details &= "<TD align=""right""><nobr>Signal:</nobr></TD>" & vbCrLf
                     details &= "<TD><nobr>" & location.Signal & "</nobr></TD>" & vbCrLf
@@ -540,8 +540,8 @@ Public Class ExportKMZPushpin
             End If
 
             'Temperature
-            If location.Temperature >= Calmeren_IO.CalmerenLocation.MIN_TEMP And _
-               location.Temperature <= Calmeren_IO.CalmerenLocation.MAX_TEMP Then
+            If location.Temperature >= Trackstick_IO.TrackstickLocation.MIN_TEMP And _
+               location.Temperature <= Trackstick_IO.TrackstickLocation.MAX_TEMP Then
                 details &= "<TR>" & vbCrLf
                 details &= "<TD align=""right""><nobr>Temperature:</nobr></TD>" & vbCrLf
                 details &= "<TD><nobr>" & location.GetTemperature(True) & "</nobr></TD>" & vbCrLf
@@ -567,7 +567,7 @@ Public Class ExportKMZPushpin
             End If
 
             'Write the XY coordinates to the placemark
-            If location.PowerChange = Calmeren_IO.CalmerenLocation.PowerState.None Then
+            If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
                 placemark &= "<LookAt>" & vbCrLf
                 placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
                 placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf
@@ -581,7 +581,7 @@ Public Class ExportKMZPushpin
                 placemark &= "<tilt>0</tilt>" & vbCrLf
                 ' When the photo course is shown, the view turns to the direction of travel.
                 ' Otherwise it faces north.
-                If bPhotoCourseVisible AndAlso location.Course <> Calmeren_IO.CalmerenLocation.INVALID_COURSE Then
+                If bPhotoCourseVisible AndAlso location.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE Then
                     ' Values up to 180 pass through as the heading and larger ones wrap to
                     ' negative. A course of 270 becomes -90, and 180 stays 180.
                     placemark &= "<heading>" & IIf(location.Course <= 180, location.Course, location.Course - 360) & "</heading>" & vbCrLf

@@ -7,7 +7,7 @@ Public Class ExportKMZRealTimeTrack
 
     Private bFlyToLastRecorded As Boolean
 
-    Public Sub New(ByVal locations As Calmeren_IO.CalmerenLocations, ByVal FlyToLastRecorded As Boolean)
+    Public Sub New(ByVal locations As Trackstick_IO.TrackstickLocations, ByVal FlyToLastRecorded As Boolean)
         ' Every live export is continuous, with zero photo resize pixels and photo course hidden;
         ' callers cannot change these.
         MyBase.New(locations, True, 0, False)
@@ -19,12 +19,12 @@ Public Class ExportKMZRealTimeTrack
         Dim sXML As String = ""
         Dim sTitle As String
         Dim sDescription As String
-        Dim locations As Calmeren_IO.CalmerenLocations
+        Dim locations As Trackstick_IO.TrackstickLocations
 
-        locations = New Calmeren_IO.CalmerenLocations
+        locations = New Trackstick_IO.TrackstickLocations
         ' Any data source other than a single location collection counts as empty, so the
         ' placeholder folder is written.
-        If TypeOf Me.DataSource Is Calmeren_IO.CalmerenLocations Then
+        If TypeOf Me.DataSource Is Trackstick_IO.TrackstickLocations Then
             locations = Me.DataSource
         End If
         If locations.Count = 0 Then
@@ -41,7 +41,7 @@ Public Class ExportKMZRealTimeTrack
         Else
             Dim dTimeStamp As Date
             Dim sTimeStamp As String
-            Dim loc As Calmeren_IO.CalmerenLocation
+            Dim loc As Trackstick_IO.TrackstickLocation
 
             dTimeStamp = Date.UtcNow.AddSeconds(2)
             sTimeStamp = Format(dTimeStamp, "yyyy-MM-dd") & "T" & _
@@ -63,7 +63,7 @@ Public Class ExportKMZRealTimeTrack
                     sXML = sXML & "<range>" & Math.Round(loc.Altitude, 1) + 100 & "</range>" & vbCrLf
                 End If
                 sXML = sXML & "<tilt>0</tilt>" & vbCrLf
-                If loc.Course <> Calmeren_IO.CalmerenLocation.INVALID_ALTITUDE Then
+                If loc.Course <> Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
                     sXML = sXML & "<heading>" & loc.Course & "</heading>" & vbCrLf
                 End If
                 sXML = sXML & "</LookAt>" & vbCrLf

@@ -5,7 +5,7 @@
 Public Class ExportKMZTimeLine
     Inherits ExportKMZFlyThrough
 
-    Public Sub New(ByVal locations As Calmeren_IO.CalmerenLocations, ByVal Continuous As Boolean, 
+    Public Sub New(ByVal locations As Trackstick_IO.TrackstickLocations, ByVal Continuous As Boolean, 
             ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(locations, Continuous, PhotoResizePixels, PhotoCourseVisible)
         ' Assigned after the base constructor returns, so this value wins over anything the base
@@ -13,25 +13,25 @@ Public Class ExportKMZTimeLine
         Me.bTimestamp = True
         SetIcons()
     End Sub
-    Public Sub New(ByVal tracks As Calmeren_IO.CalmerenTracks, ByVal Continuous As Boolean, 
+    Public Sub New(ByVal tracks As Trackstick_IO.TrackstickTracks, ByVal Continuous As Boolean, 
             ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(tracks, Continuous, PhotoResizePixels, PhotoCourseVisible)
         Me.bTimestamp = True
         SetIcons()
     End Sub
-    Public Sub New(ByVal routes As Calmeren_IO.CalmerenRoutes, ByVal Continuous As Boolean,
+    Public Sub New(ByVal routes As Trackstick_IO.TrackstickRoutes, ByVal Continuous As Boolean,
         ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(routes, Continuous, PhotoResizePixels, PhotoCourseVisible)
         Me.bTimestamp = True
         SetIcons()
     End Sub
-    Public Sub New(ByVal route As Calmeren_IO.CalmerenRoute, ByVal Continuous As Boolean,
+    Public Sub New(ByVal route As Trackstick_IO.TrackstickRoute, ByVal Continuous As Boolean,
         ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(route, Continuous, PhotoResizePixels, PhotoCourseVisible)
         Me.bTimestamp = True
         SetIcons()
     End Sub
-    Public Sub New(ByVal locations() As Calmeren_IO.CalmerenLocations, ByVal Continuous As Boolean,
+    Public Sub New(ByVal locations() As Trackstick_IO.TrackstickLocations, ByVal Continuous As Boolean,
         ByVal PhotoResizePixels As Integer, ByVal PhotoCourseVisible As Boolean)
         MyBase.New(locations, Continuous, PhotoResizePixels, PhotoCourseVisible)
         Me.bTimestamp = True

@@ -16,14 +16,14 @@ Public MustInherit Class ExportMarkupLanguage
     Protected MustOverride Function GetTracksHeader() As String
     Protected MustOverride Function GetRoutesHeader() As String
     Protected MustOverride Function GetDatesHeader() As String
-    Protected MustOverride Sub WriteLocation(ByVal location As Calmeren_IO.CalmerenLocation)
-    Protected MustOverride Sub WriteTrack(ByVal track As Calmeren_IO.CalmerenTrack, ByVal TrackNumber As Integer)
-    Protected MustOverride Sub WriteRoute(ByVal route As Calmeren_IO.CalmerenRoute, ByVal RouteNumber As Integer)
-    Protected MustOverride Sub WriteDate(ByVal locations As Calmeren_IO.CalmerenLocations, ByVal DateString As String)
+    Protected MustOverride Sub WriteLocation(ByVal location As Trackstick_IO.TrackstickLocation)
+    Protected MustOverride Sub WriteTrack(ByVal track As Trackstick_IO.TrackstickTrack, ByVal TrackNumber As Integer)
+    Protected MustOverride Sub WriteRoute(ByVal route As Trackstick_IO.TrackstickRoute, ByVal RouteNumber As Integer)
+    Protected MustOverride Sub WriteDate(ByVal locations As Trackstick_IO.TrackstickLocations, ByVal DateString As String)
 #End Region
 
 #Region "Constructors"
-    Public Sub New(ByVal locations As Calmeren_IO.CalmerenLocations, ByVal Continuous As Boolean)
+    Public Sub New(ByVal locations As Trackstick_IO.TrackstickLocations, ByVal Continuous As Boolean)
         MyBase.New(locations)
         bContinuous = Continuous
         ' Metadata and bounds are taken from the collection itself.
@@ -39,7 +39,7 @@ Public MustInherit Class ExportMarkupLanguage
         dLongitudeBoundWest = locations.LongitudeBoundWest
     End Sub
 
-    Public Sub New(ByVal tracks As Calmeren_IO.CalmerenTracks, ByVal Continuous As Boolean)
+    Public Sub New(ByVal tracks As Trackstick_IO.TrackstickTracks, ByVal Continuous As Boolean)
         MyBase.new(tracks)
         bContinuous = Continuous
         ' With an empty collection, metadata and bounds keep their defaults.
@@ -58,7 +58,7 @@ Public MustInherit Class ExportMarkupLanguage
         End If
     End Sub
 
-    Public Sub New(ByVal routes As Calmeren_IO.CalmerenRoutes, ByVal Continuous As Boolean)
+    Public Sub New(ByVal routes As Trackstick_IO.TrackstickRoutes, ByVal Continuous As Boolean)
         MyBase.new(routes)
         bContinuous = Continuous
         If routes.Count > 0 Then
@@ -76,7 +76,7 @@ Public MustInherit Class ExportMarkupLanguage
         End If
     End Sub
 
-    Public Sub New(ByVal route As Calmeren_IO.CalmerenRoute, ByVal Continuous As Boolean)
+    Public Sub New(ByVal route As Trackstick_IO.TrackstickRoute, ByVal Continuous As Boolean)
         MyBase.new(route)
         bContinuous = Continuous
         Me.DeviceName = route.DeviceName
@@ -91,7 +91,7 @@ Public MustInherit Class ExportMarkupLanguage
         dLongitudeBoundWest = route.LongitudeBoundWest
     End Sub
 
-    Public Sub New(ByVal locations() As Calmeren_IO.CalmerenLocations, ByVal Continuous As Boolean)
+    Public Sub New(ByVal locations() As Trackstick_IO.TrackstickLocations, ByVal Continuous As Boolean)
         MyBase.New(locations)
         bContinuous = Continuous
         ' Metadata comes from the first collection in the array; an empty array leaves metadata
@@ -104,16 +104,16 @@ Public MustInherit Class ExportMarkupLanguage
             Me.FirmwareVersion = locations(0).FirmwareVersion
             Me.ProductName = locations(0).ProductName
             ' Bounds are not combined across the collections; all four are set to LAT_LONG_NONE.
-            dLatitudeBoundNorth = Calmeren_IO.CalmerenLocations.LAT_LONG_NONE
-            dLatitudeBoundSouth = Calmeren_IO.CalmerenLocations.LAT_LONG_NONE
-            dLongitudeBoundEast = Calmeren_IO.CalmerenLocations.LAT_LONG_NONE
-            dLongitudeBoundWest = Calmeren_IO.CalmerenLocations.LAT_LONG_NONE
+            dLatitudeBoundNorth = Trackstick_IO.TrackstickLocations.LAT_LONG_NONE
+            dLatitudeBoundSouth = Trackstick_IO.TrackstickLocations.LAT_LONG_NONE
+            dLongitudeBoundEast = Trackstick_IO.TrackstickLocations.LAT_LONG_NONE
+            dLongitudeBoundWest = Trackstick_IO.TrackstickLocations.LAT_LONG_NONE
         End If
     End Sub
 #End Region
 
 #Region "Create Writes"
-    Protected Overridable Sub WriteLocations(ByVal locations As Calmeren_IO.CalmerenLocations)
+    Protected Overridable Sub WriteLocations(ByVal locations As Trackstick_IO.TrackstickLocations)
 
         Dim i As Integer = 0
 
@@ -122,7 +122,7 @@ Public MustInherit Class ExportMarkupLanguage
         Next
     End Sub
 
-    Protected Overridable Sub WriteTracks(ByVal tracks As Calmeren_IO.CalmerenTracks)
+    Protected Overridable Sub WriteTracks(ByVal tracks As Trackstick_IO.TrackstickTracks)
 
         Dim i As Integer = 0
 
@@ -133,7 +133,7 @@ Public MustInherit Class ExportMarkupLanguage
 
     End Sub
 
-    Protected Overridable Sub WriteRoutes(ByVal routes As Calmeren_IO.CalmerenRoutes)
+    Protected Overridable Sub WriteRoutes(ByVal routes As Trackstick_IO.TrackstickRoutes)
 
         Dim i As Integer = 0
 
@@ -143,7 +143,7 @@ Public MustInherit Class ExportMarkupLanguage
         Next
     End Sub
 
-    Protected Overridable Sub WriteDates(ByVal dates() As Calmeren_IO.CalmerenLocations)
+    Protected Overridable Sub WriteDates(ByVal dates() As Trackstick_IO.TrackstickLocations)
 
         Dim i As Integer = 0
         Dim sTemp As String
@@ -165,13 +165,13 @@ Public MustInherit Class ExportMarkupLanguage
     End Function
     Protected Overrides Function FileHeader(ByVal FileName As String) As String
         ' Any data source type not listed here gets an empty header.
-        If TypeOf Me.DataSource Is Calmeren_IO.CalmerenLocations Then
+        If TypeOf Me.DataSource Is Trackstick_IO.TrackstickLocations Then
             Return GetLocationsHeader()
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenRoutes Then
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickRoutes Then
             Return GetRoutesHeader()
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenTracks Then
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickTracks Then
             Return GetTracksHeader()
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenLocations() Then
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickLocations() Then
             Return GetDatesHeader()
         Else
             Return ""
@@ -180,26 +180,26 @@ Public MustInherit Class ExportMarkupLanguage
     End Function
     Protected Overrides Sub FileWriteLocations()
         ' Same type dispatch as FileHeader; a data source of any other type writes nothing.
-        If TypeOf Me.DataSource Is Calmeren_IO.CalmerenLocations Then
-            Dim locations As Calmeren_IO.CalmerenLocations
+        If TypeOf Me.DataSource Is Trackstick_IO.TrackstickLocations Then
+            Dim locations As Trackstick_IO.TrackstickLocations
             locations = Me.DataSource
             Me.WriteLocations(locations)
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenRoutes Then
-            Dim routes As Calmeren_IO.CalmerenRoutes
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickRoutes Then
+            Dim routes As Trackstick_IO.TrackstickRoutes
             routes = Me.DataSource
             Me.WriteRoutes(routes)
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenTracks Then
-            Dim tracks As Calmeren_IO.CalmerenTracks
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickTracks Then
+            Dim tracks As Trackstick_IO.TrackstickTracks
             tracks = Me.DataSource
             Me.WriteTracks(tracks)
-        ElseIf TypeOf Me.DataSource Is Calmeren_IO.CalmerenLocations() Then
-            Dim dates() As Calmeren_IO.CalmerenLocations = Me.DataSource
+        ElseIf TypeOf Me.DataSource Is Trackstick_IO.TrackstickLocations() Then
+            Dim dates() As Trackstick_IO.TrackstickLocations = Me.DataSource
             Me.WriteDates(dates)
         End If
     End Sub
 
 #Region "TimeStamps"
-    Protected Function GetMarkupTimeStamp(ByVal location As Calmeren_IO.CalmerenLocation, _
+    Protected Function GetMarkupTimeStamp(ByVal location As Trackstick_IO.TrackstickLocation, _
             Optional ByVal UseDateTimeEstimate As Boolean = False) As String
         Dim sTimeStamp As String
         Dim dTimeStamp As Date

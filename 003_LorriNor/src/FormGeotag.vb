@@ -1,4 +1,4 @@
-Imports Calmeren_IO
+Imports Trackstick_IO
 Imports LorriNor.FlickrMethods
 Imports FlickrNet.Flickr
 Imports System.ComponentModel

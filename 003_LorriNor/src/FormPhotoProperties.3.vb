@@ -3,7 +3,7 @@ Imports System.Data.DataTableExtensions
 Imports System.IO
 Imports FlickrNet
 Imports Calmeren_Utilities
-Imports Calmeren_IO
+Imports Trackstick_IO
 Imports ElbeVex
 
 Partial Public Class FormPhotoProperties
