@@ -114,4 +114,50 @@ Module Constants
         Return WebPageSubDirFileName
     End Function
 
+    ''' <summary>
+    ''' The save dialogs' own overwrite prompt is off, so their FileOk handlers call this to add the
+    ''' extension and ask before a file is replaced.
+    ''' </summary>
+    Public Sub SaveFileDialog_FileOk(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+        If TypeOf sender Is System.Windows.Forms.SaveFileDialog Then
+            Dim iDialog As SaveFileDialog
+            Dim arrFilter(), sSelectedFilter, sFileName As String
+
+            iDialog = CType(sender, SaveFileDialog)
+
+            ' Example: "Google Earth (*.kmz)|*.kmz" with FilterIndex 1 gives "*.kmz", then ".kmz".
+            arrFilter = iDialog.Filter.Split("|")
+            sSelectedFilter = arrFilter(iDialog.FilterIndex * 2 - 1)
+            sSelectedFilter = sSelectedFilter.Substring(1)
+
+            If sSelectedFilter <> System.IO.Path.GetExtension(iDialog.FileName) Then
+                ' A name without the extension gets it appended, e.g. "trip" becomes "trip.kmz".
+                iDialog.FileName &= sSelectedFilter
+            End If
+            sFileName = iDialog.FileName
+
+            If sSelectedFilter = ".kmz" And sFileName.Contains("#") Then
+                MsgBox("Google Earth (*.kmz) file names cannot contain the '#' character.", MsgBoxStyle.Exclamation)
+                ' Clearing FileName instead of cancelling lets the dialog close; Export then
+                ' treats the empty name as cancelled.
+                iDialog.FileName = ""
+                Exit Sub
+            End If
+
+            If sSelectedFilter = ".*" Then
+                sFileName = System.IO.Path.Combine(IO.Path.GetDirectoryName(sFileName), IO.Path.GetFileNameWithoutExtension(sFileName) + " (Web Page)")
+                sFileName = System.IO.Path.Combine(sFileName, System.IO.Path.GetFileNameWithoutExtension(sFileName) + ".html")
+            End If
+
+            If IO.File.Exists(sFileName) Then
+                Dim dgr1 As DialogResult = MsgBox("File " & sFileName & " already exists." & vbNewLine & "Do you want to replace it?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question Or MsgBoxStyle.Critical, iDialog.Title)
+
+                If Not dgr1 = DialogResult.Yes Then
+                    ' The same applies when the user declines to replace the file.
+                    iDialog.FileName = ""
+                End If
+            End If
+        End If
+    End Sub
+
 End Module
