@@ -194,38 +194,7 @@ Partial Public Class FormPhotoProperties
                 Case Is = 1 'LorriNor *.tsf file
                     'Declare as Calmeren File
                     Dim tsfTrackPoints As New FileFormatTSF(sTrackPointFileName)
-                    ' A TSF file can carry its own time zone choice. When present it presets the
-                    ' dialog; otherwise the saved preferences do.
-                    If tsfTrackPoints.TimeZone IsNot Nothing Then
-                        ' "As Recorded" is a marker value meaning the logged times are used
-                        ' without a zone shift.
-                        If tsfTrackPoints.TimeZone = "As Recorded" Then
-                            frmTimezone.optAsRecorded.Checked = True
-                        Else
-                            frmTimezone.optSpecificTimeZone.Checked = True
-                            frmTimezone.cboTimeZone.SelectedItem = tsfTrackPoints.TimeZone
-                        End If
-                        frmTimezone.chkAutoAdjustDaylightSavings.Checked = _
-                                    tsfTrackPoints.AutoAdjustForDaylightSavings
-                    Else
-                        frmTimezone.chkAutoAdjustDaylightSavings.Checked = _
-                            FormPreferences.AutoAdjustForDaylightSavings
-
-                        ' An empty preference means as recorded, "local" means the machine's zone,
-                        ' and anything else is a zone name for the combo box.
-                        If FormPreferences.TimeZone = "" Then
-                            'Nothing was stored
-                            frmTimezone.optAsRecorded.Checked = True
-                        ElseIf FormPreferences.TimeZone = "local" Then
-                            'Local timezone was stored
-                            frmTimezone.optSpecificTimeZone.Checked = True
-                            frmTimezone.SetTimeZoneToLocalTime()
-                        Else
-                            'A specific timezone was stored
-                            frmTimezone.optSpecificTimeZone.Checked = True
-                            frmTimezone.cboTimeZone.SelectedItem = FormPreferences.TimeZone
-                        End If
-                    End If
+                    frmTimezone.SetTimeZone(tsfTrackPoints.TimeZone, tsfTrackPoints.AutoAdjustForDaylightSavings)
                     frmTimezone.ShowDialog(Me)
                     'If Ok clicked
                     If frmTimezone.Result = Windows.Forms.DialogResult.OK Then

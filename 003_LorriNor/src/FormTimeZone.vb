@@ -121,6 +121,45 @@ Public Class FormTimeZone
       End If
    End Sub
 
+   ''' <summary>
+   ''' Presets the choices from a file's stored time zone, or, when it stores none (Nothing), from the
+   ''' preferences.
+   ''' </summary>
+   Public Sub SetTimeZone(ByVal TimeZone As String, ByVal AutoAdjustForDaylightSavings As Boolean)
+      ' A TSF file can carry its own time zone choice. When present it presets the
+      ' dialog; otherwise the saved preferences do.
+      If TimeZone IsNot Nothing Then
+         ' "As Recorded" is a marker value meaning the logged times are used
+         ' without a zone shift.
+         If TimeZone = "As Recorded" Then
+            optAsRecorded.Checked = True
+         Else
+            optSpecificTimeZone.Checked = True
+            cboTimeZone.SelectedItem = TimeZone
+         End If
+         chkAutoAdjustDaylightSavings.Checked = _
+                  AutoAdjustForDaylightSavings
+      Else
+         chkAutoAdjustDaylightSavings.Checked = _
+            FormPreferences.AutoAdjustForDaylightSavings
+
+         ' An empty preference means as recorded, "local" means the machine's zone,
+         ' and anything else is a zone name for the combo box.
+         If FormPreferences.TimeZone = "" Then
+            'Nothing was stored
+            optAsRecorded.Checked = True
+         ElseIf FormPreferences.TimeZone = "local" Then
+            'Local timezone was stored
+            optSpecificTimeZone.Checked = True
+            SetTimeZoneToLocalTime()
+         Else
+            'A specific timezone was stored
+            optSpecificTimeZone.Checked = True
+            cboTimeZone.SelectedItem = FormPreferences.TimeZone
+         End If
+      End If
+   End Sub
+
    Public Sub New()
       Me.InitializeComponent()
       sDeviceProductName = "GPS device"

@@ -1,0 +1,147 @@
+Imports System.ComponentModel
+
+''' <summary>
+''' The start of the main window, its preferences, the system tray menu and the View and Options
+''' commands.
+''' </summary>
+Partial Public Class FormMain
+
+#Region "Start and exit"
+
+    ''' <summary>
+    ''' The window starts minimized in the system tray; unless the program was started with -MIN it
+    ''' is shown. A .tsf file named on the command line is opened, as the running instance does for
+    ''' the next one (My.MyApplication).
+    ''' </summary>
+    Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim bMinimized As Boolean = False
+
+        openFileDialog1 = New OpenFileDialog
+        openFileDialog1.Filter = "Trackstick File (*.tsf)|*.tsf|All Files (*.*)|*.*"
+        frmTimeZone = New FormTimeZone
+        frmDownloadPrompt = New FormDownloadPrompt
+        frmUpdatePrompt = New FormQuestionPrompt
+        frmClearMemoryPrompt = New FormQuestionPrompt
+
+        For Each sArgument As String In My.Application.CommandLineArgs
+            If UCase(sArgument) = "-MIN" Then bMinimized = True
+        Next
+        If Not bMinimized Then
+            Me.ShowInTaskbar = True
+            Me.WindowState = FormWindowState.Maximized
+        End If
+        For Each sArgument As String In My.Application.CommandLineArgs
+            If System.IO.File.Exists(sArgument) And System.IO.Path.GetExtension(sArgument) = ".tsf" Then
+                FileOpen(sArgument)
+                Exit For
+            End If
+        Next
+
+        LoadSettings.RunWorkerAsync()
+    End Sub
+
+    ''' <summary>
+    ''' Reading a preference loads the user's settings file, off the UI thread; the window applies
+    ''' them when the worker reports.
+    ''' </summary>
+    Private Sub LoadSettings_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles LoadSettings.DoWork
+        e.Result = FormPreferences.DateFormat
+        LoadSettings.ReportProgress(100)
+    End Sub
+
+    ''' <summary>
+    ''' Applies the preferences and starts looking for the device.
+    ''' </summary>
+    Private Sub LoadSettings_ProgressChanged(ByVal sender As Object, ByVal e As ProgressChangedEventArgs) Handles LoadSettings.ProgressChanged
+        ApplySettings()
+        tmrDeviceCheck.Enabled = True
+    End Sub
+
+    ''' <summary>
+    ''' Puts the preferences into effect in the main window and its locations windows.
+    ''' </summary>
+    Private Sub ApplySettings()
+        tmrCheckForUpdates.Enabled = My.Settings.chkAutoCheckForUpdates
+        If RecordedLocations IsNot Nothing Then
+            RecordedLocations.MapLink = FormPreferences.MapLink
+            For i As Integer = 0 To RecordedLocations.Count - 1
+                RecordedLocations(i).MapLink = FormPreferences.MapLink
+            Next
+        End If
+        For Each child As Form In Me.MdiChildren
+            If TypeOf child Is FormLocations Then CType(child, FormLocations).SetColumnStyles()
+        Next
+        SetStartWithWindows(My.Settings.chkStartWithWindows)
+    End Sub
+
+    ''' <summary>
+    ''' Adds the program, minimized to the tray, to the programs the user's sign-in starts, or takes
+    ''' it away.
+    ''' </summary>
+    Private Sub SetStartWithWindows(ByVal Start As Boolean)
+        Try
+            Using key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run")
+                If Start Then
+                    key.SetValue(My.Application.Info.ProductName, """" & Application.ExecutablePath & """ -MIN")
+                ElseIf key.GetValue(My.Application.Info.ProductName) IsNot Nothing Then
+                    key.DeleteValue(My.Application.Info.ProductName)
+                End If
+            End Using
+        Catch ex As Exception
+            ' Without access to the registry the program is simply not started at sign-in.
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closes the program; the tray icon goes when the window has closed.
+    ''' </summary>
+    Public Sub ExitApp()
+        Me.Close()
+    End Sub
+
+    Private Sub FormMain_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        TSMNotifyIcon.Visible = False
+    End Sub
+
+#End Region
+
+#Region "System tray"
+
+    ''' <summary>
+    ''' Turns the tray menu off while a long job runs in a window, and on again afterwards.
+    ''' </summary>
+    Public Sub SystemTrayContextMenuEnabled(ByVal Enabled As Boolean)
+        NotificationMenuStrip.Enabled = Enabled
+    End Sub
+
+    Private Sub mnuContextOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContextOpen.Click
+        Me.ShowInTaskbar = True
+        Me.Show()
+        If Me.WindowState = FormWindowState.Minimized Then
+            Me.WindowState = FormWindowState.Maximized
+        End If
+        Me.Activate()
+    End Sub
+
+    Private Sub mnuContextQuit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContextQuit.Click
+        ExitApp()
+    End Sub
+
+#End Region
+
+#Region "Options and View"
+
+    Private Sub Options_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripBtnOptions.Click, mnuToolsOptions.Click, mnuContextOptions.Click
+        Using frmPreferences As New FormPreferences
+            If frmPreferences.ShowDialog(Me) = DialogResult.OK Then ApplySettings()
+        End Using
+    End Sub
+
+    Private Sub DeviceStatusToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeviceStatusToolStripMenuItem.Click
+        DeviceStatusToolStripMenuItem.Checked = Not DeviceStatusToolStripMenuItem.Checked
+        tblDeviceInfoPanel.Visible = DeviceStatusToolStripMenuItem.Checked
+    End Sub
+
+#End Region
+
+End Class
