@@ -191,16 +191,16 @@ Partial Public Class FormPhotoProperties
             clmColumn11.Width = 87
             clmColumn11.DefaultCellStyle = New DataGridViewCellStyle
             clmColumn11.SortMode = DataGridViewColumnSortMode.NotSortable
-            ' With column text on, every row shows the label even without a URL, so CellFormatting
-            ' blanks it where MapLinkURL is DBNull.
-            clmColumn11.UseColumnTextForLinkValue = True
-            clmColumn11.Text = FormPreferences.GetMapLinkLabel
             clmColumn11.Name = "MapLink"
             With clmColumn11.DefaultCellStyle
                 .Alignment = DataGridViewContentAlignment.MiddleCenter
                 .NullValue = ""
             End With
             .Columns.Add(clmColumn11)
+            ' With column text on, every row shows the label even without a URL, so CellFormatting
+            ' blanks it where MapLinkURL is DBNull.
+            clmColumn11.UseColumnTextForLinkValue = True
+            clmColumn11.Text = FormPreferences.GetMapLinkLabel
             .Columns(.Columns.Count - 1).DisplayIndex = .Columns.Count - 1
             ' Add a hidden map link URL column.
             Dim clmColumn12 As New DataGridViewTextBoxColumn
@@ -277,7 +277,7 @@ Partial Public Class FormPhotoProperties
             Dim strPhotoFullPath As String = openFileDialog1.FileName
             Dim PhotoFileInfo As FileInfo = New System.IO.FileInfo(strPhotoFullPath)
             tabPhotoProperties.SelectedTab = tpgPhotos
-            tblPhotos.AddPhoto(PhotoFileInfo, Nothing)
+            tblPhotos.AddPhoto(PhotoFileInfo, CType(Nothing, LocationsTable))
             ' Moves to the last row, where the added photo is expected. A row change raises
             ' RowEnter, which loads the preview.
             dgvPhotos.CurrentCell = dgvPhotos.Rows(dgvPhotos.Rows.Count - 1).Cells(0)

@@ -259,7 +259,7 @@ Partial Public Class FormPhotoProperties
         Me.dgvTrackSummary.DataSource = Nothing
         Me.dgvTrackSummary.Visible = False
 
-        statusForm = New FormStatus(Me, Nothing)
+        statusForm = New FormStatus(Me, CType(Nothing, BackgroundWorker))
 
         statusForm.lblDescription.Font = _
             New Font(statusForm.Font, FontStyle.Bold)

@@ -213,8 +213,6 @@ Partial Public Class FormPhotoProperties
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.DisplayedCells
             .DefaultCellStyle = New DataGridViewCellStyle()
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .UseColumnTextForLinkValue = True
-            .Text = FormPreferences.GetMapLinkLabel
             .Name = "MapLink"
         End With
         With dcLink.DefaultCellStyle
@@ -222,6 +220,8 @@ Partial Public Class FormPhotoProperties
             .NullValue = "----"
         End With
         dgvDataGridView.Columns.Add(dcLink)
+        dcLink.UseColumnTextForLinkValue = True
+        dcLink.Text = FormPreferences.GetMapLinkLabel
         dgvDataGridView.Columns(dgvDataGridView.Columns.Count - 1).DisplayIndex = dgvDataGridView.Columns.Count - 1
 
         dcColumn = New DataGridViewTextBoxColumn

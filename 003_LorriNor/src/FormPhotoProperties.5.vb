@@ -15,12 +15,12 @@ Partial Public Class FormPhotoProperties
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .Text = "Back"
-            ' The link shows the column text "Back" instead of a bound value. The click handler
-            ' compares the cell value with "Back", so both strings must match.
-            .UseColumnTextForLinkValue = True
         End With
         dgvDataGridView.Columns.Add(cRowLink)
+        cRowLink.Text = "Back"
+        ' The link shows the column text "Back" instead of a bound value. The click handler
+        ' compares the cell value with "Back", so both strings must match.
+        cRowLink.UseColumnTextForLinkValue = True
 
         Dim cTrackNumber As New DataGridViewTextBoxColumn
         With cTrackNumber

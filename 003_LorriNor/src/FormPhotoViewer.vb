@@ -981,15 +981,15 @@ Public Class FormPhotoViewer
             .Width = 87
             .DefaultCellStyle = New DataGridViewCellStyle
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            ' Each link cell shows the same label text while its value stays the URL. The hidden
-            ' MapLinkURL column below holds that URL for the click handler.
-            .UseColumnTextForLinkValue = True
-            .Text = FormPreferences.GetMapLinkLabel
             .Name = "MapLink"
         End With
         clmLink.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         clmLink.DefaultCellStyle.NullValue = ""
         dgvDataGridView.Columns.Add(clmLink)
+        ' Each link cell shows the same label text while its value stays the URL. The hidden
+        ' MapLinkURL column below holds that URL for the click handler.
+        clmLink.UseColumnTextForLinkValue = True
+        clmLink.Text = FormPreferences.GetMapLinkLabel
         dgvDataGridView.Columns(dgvDataGridView.Columns.Count - 1).DisplayIndex = dgvDataGridView.Columns.Count - 1
 
         'MapLinkURL (hidden):

@@ -166,9 +166,9 @@ Public Class PhotosTable
 
       Try
         fsPhoto = New FileStream(photo.FullName, FileMode.Open, FileAccess.Read)
-        ' validateImageData False skips a full decode. The stream must stay open while imgPhoto is
-        ' used, so both are released only in Finally.
-        imgPhoto = System.Drawing.Image.FromStream(fsPhoto, False, False)
+        ' Read from the file: under Mono an image read from a stream holds no EXIF property items.
+        ' Both are released only in Finally.
+        imgPhoto = System.Drawing.Image.FromFile(photo.FullName)
         ReDim objRows(10)
         Dim iIndex As Integer
         iIndex = 0
