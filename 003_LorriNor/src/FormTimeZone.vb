@@ -62,7 +62,7 @@ Public Class FormTimeZone
    Private Sub FormTimeZone_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
       ' The close box counts as Cancel and only hides the form, so callers can still read Result
       ' and TimeZone afterwards.
-      If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+      If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing AndAlso Me.Visible Then
          drResult = DialogResult.Cancel
          e.Cancel = True
          Me.Hide()
