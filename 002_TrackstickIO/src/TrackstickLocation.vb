@@ -1534,9 +1534,8 @@ Partial Public Class TrackstickLocation
 
 		' Sets information for the actual status of the Trackstick and it records
 		If fxDate Then
-			' This takes the low four bits of byte 22, which was already copied from the
-			' status block above.
-			bytes(28) = bytes(22) And &HF
+			' Only the fix (bit 0 of the status flags) has a record flag to go to.
+			bytes(28) = bMXDine And &H1
 		Else
 			bytes(28) = 0
 		End If

@@ -81,4 +81,13 @@ Public Class DeviceTests
         Assert.Throws(Of InvalidCommandStructureCheckSumException)(Function() tstk.GetDeviceName)
     End Sub
 
+    <Fact>
+    Public Sub LiveFixReadsAsAFixWhateverItsCourse()
+        IO.File.WriteAllText(IO.Path.Combine(sFolder, "fixes.txt"), "45.001,-75.5,80,10,90")
+        tstk.Open()
+        Dim location As New TrackstickLocation(tstk.GetCurrentStatus, True, 1)
+        Assert.True(location.GPSFix)
+        Assert.Equal(45.001, location.Latitude, 5)
+    End Sub
+
 End Class
