@@ -60,12 +60,10 @@ Public Class FormTimeZone
    End Function
 
    Private Sub FormTimeZone_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-      ' The close box counts as Cancel and only hides the form, so callers can still read Result
-      ' and TimeZone afterwards.
-      If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+      ' Any close but OK counts as Cancel. A dialog is only hidden when it closes, so callers can
+      ' still read Result and TimeZone afterwards.
+      If Me.DialogResult <> DialogResult.OK Then
          drResult = DialogResult.Cancel
-         e.Cancel = True
-         Me.Hide()
       End If
    End Sub
 
@@ -79,7 +77,7 @@ Public Class FormTimeZone
             FormPreferences.PromptForTimeZoneDownloading = Not chkDoNotAskAgain.Checked
          End If
          drResult = DialogResult.OK
-         Me.Hide()
+         Me.DialogResult = DialogResult.OK
       End If
    End Sub
 
