@@ -53,9 +53,9 @@ Public Class ExportKMZRealTimeTrack
                 sXML = sXML & "<LookAt>" & vbCrLf
                 sXML = sXML & "<longitude>" & loc.Longitude & "</longitude>" & vbCrLf
                 sXML = sXML & "<latitude>" & loc.Latitude & "</latitude>" & vbCrLf
-                If FormPreferences.ClampAltitudes Then
-                    ' With clamped altitudes the range is fixed at 1200, not derived from
-                    ' altitude.
+                If FormPreferences.ClampAltitudes Or loc.Altitude = Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
+                    ' With clamped or no altitudes the range is fixed at 1200, not derived
+                    ' from altitude.
                     sXML = sXML & "<range>1200</range>" & vbCrLf
                 Else
                     ' Range is the altitude rounded to one decimal plus 100; e.g. altitude 352.37
@@ -63,7 +63,7 @@ Public Class ExportKMZRealTimeTrack
                     sXML = sXML & "<range>" & Math.Round(loc.Altitude, 1) + 100 & "</range>" & vbCrLf
                 End If
                 sXML = sXML & "<tilt>0</tilt>" & vbCrLf
-                If loc.Course <> Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
+                If loc.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE Then
                     sXML = sXML & "<heading>" & loc.Course & "</heading>" & vbCrLf
                 End If
                 sXML = sXML & "</LookAt>" & vbCrLf

@@ -118,6 +118,7 @@ Public Class FormPhotoSyncCameraTime
 
                 dSystemDateTimeDiff = tstkTime.SystemDateTimeDiff
                 dblGMTOffset = tstk.GetTimeDifference() ' # of minutes
+                dSystemDateTimeDiff -= dblGMTOffset * 60 ' The clock reads UTC; the device's time is that plus its time difference.
                 ' The GMT offset is in minutes and is applied before the year check. Any year up
                 ' to 2004 is treated as no valid time.
                 If Year(tstkTime.DateTime.AddMinutes(dblGMTOffset)) <= 2004 Then ' Needed because the year is not a legitimate user-chosen date
