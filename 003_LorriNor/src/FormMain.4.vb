@@ -10,19 +10,12 @@ Partial Public Class FormMain
 
     ''' <summary>
     ''' The window starts minimized in the system tray; unless the program was started with -MIN it
-    ''' is shown. A .tsf file named on the command line is opened, as the running instance does for
-    ''' the next one (My.MyApplication).
+    ''' is shown. This is settled before the window exists: changing ShowInTaskbar later makes a new
+    ''' window, which loads again.
     ''' </summary>
-    Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Public Sub New()
+        InitializeComponent()
         Dim bMinimized As Boolean = False
-
-        openFileDialog1 = New OpenFileDialog
-        openFileDialog1.Filter = "Trackstick File (*.tsf)|*.tsf|All Files (*.*)|*.*"
-        frmTimeZone = New FormTimeZone
-        frmDownloadPrompt = New FormDownloadPrompt
-        frmUpdatePrompt = New FormQuestionPrompt
-        frmClearMemoryPrompt = New FormQuestionPrompt
-
         For Each sArgument As String In My.Application.CommandLineArgs
             If UCase(sArgument) = "-MIN" Then bMinimized = True
         Next
@@ -30,6 +23,20 @@ Partial Public Class FormMain
             Me.ShowInTaskbar = True
             Me.WindowState = FormWindowState.Maximized
         End If
+    End Sub
+
+    ''' <summary>
+    ''' A .tsf file named on the command line is opened, as the running instance does for the next
+    ''' one (My.MyApplication).
+    ''' </summary>
+    Private Sub FormMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        openFileDialog1 = New OpenFileDialog
+        openFileDialog1.Filter = "Trackstick File (*.tsf)|*.tsf|All Files (*.*)|*.*"
+        frmTimeZone = New FormTimeZone
+        frmDownloadPrompt = New FormDownloadPrompt
+        frmUpdatePrompt = New FormQuestionPrompt
+        frmClearMemoryPrompt = New FormQuestionPrompt
+
         For Each sArgument As String In My.Application.CommandLineArgs
             If System.IO.File.Exists(sArgument) And System.IO.Path.GetExtension(sArgument) = ".tsf" Then
                 FileOpen(sArgument)
