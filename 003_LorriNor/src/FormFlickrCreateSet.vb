@@ -20,12 +20,12 @@ Public Class FormFlickrCreateSet
             Exit Sub
         End If
         drResult = DialogResult.OK
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         drResult = DialogResult.Cancel
-        Me.Hide()
+        Me.Close()
     End Sub
 
 End Class

@@ -141,8 +141,8 @@ Public Class FormGeotag
     End Sub
 
     ''' <summary>
-    ''' This is separate from DialogResult because the form only ever hides itself. Callers read
-    ''' this value after the dialog is hidden.
+    ''' OK only when the dialog was accepted with OK; callers read this value after the dialog has
+    ''' closed.
     ''' </summary>
     Public ReadOnly Property Result() As DialogResult
         Get
@@ -151,15 +151,12 @@ Public Class FormGeotag
     End Property
 
     ''' <summary>
-    ''' The dialog is hidden rather than destroyed when the user closes it, so the same instance and
-    ''' its cached account data can be shown again. Closing by title bar or Alt+F4 counts as Cancel.
-    ''' Other close reasons, such as application shutdown, still close the form.
+    ''' A dialog that closes is only hidden, not destroyed, so the same instance and its cached
+    ''' account data can be shown again. Any close but OK counts as Cancel.
     ''' </summary>
     Private Sub FormGeotag_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason = CloseReason.UserClosing Then
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then
             drResult = Windows.Forms.DialogResult.Cancel
-            e.Cancel = True
-            Me.Hide()
         End If
     End Sub
 
@@ -178,12 +175,12 @@ Public Class FormGeotag
         End If
 
         drResult = Windows.Forms.DialogResult.OK
-        Me.Hide()
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         drResult = DialogResult.Cancel
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
@@ -248,6 +245,7 @@ Public Class FormGeotag
         frmAuth.ShowDialog(Me)
 
         If Not frmAuth.FlickrUserAuth Is Nothing Then
+            FormPreferences.AddFlickrUser(frmAuth.FlickrUserAuth.User.Username, frmAuth.FlickrUserAuth.User.UserId, frmAuth.FlickrUserAuth.Token)
             ' An account that is already listed is not added twice. It is just selected again
             ' below.
             If Not FlickrUser_UserIDTokens.Contains(frmAuth.FlickrUserAuth.User.Username) Then
