@@ -14,9 +14,9 @@ Partial Public Class FormPhotoProperties
         Dim bUploadPhotosToFlickr As Boolean = False
         Dim iNumberPhotosGeotagged As Integer
 
-        ' args is a fixed positional list: 0 locations, 1 output folder, 2 subfolders flag, 3 mark
-        ' flag, 4 upload flag, 5 to 14 Flickr settings, 15 remove-attributes flag, 16 watermark
-        ' flag. The caller must build it in the same order.
+        ' args is a fixed positional list: 0 locations, 1 output folder, 2 set-direction flag, 3
+        ' all-matched-photos flag, 4 upload flag, 5 to 14 Flickr settings, 15 watermark flag, 16
+        ' watermark-at-bottom flag. The caller must build it in the same order.
         Dim args() As Object = CType(e.Argument, Object())
 
         'Clear geotag error collections
@@ -29,10 +29,9 @@ Partial Public Class FormPhotoProperties
 
         Dim tblTrackstickLocations As TrackstickLocations = DirectCast(args(0), TrackstickLocations)
         Dim dirOutput As IO.DirectoryInfo = DirectCast(args(1), IO.DirectoryInfo)
-        Dim bCreateSubfolderStructure As Boolean = CType(args(2), Boolean)
-        Dim bMarkPhotoAsGeotagged As Boolean = CType(args(3), Boolean)
-        Dim bRemoveAttributesFromSourceFiles As Boolean = CType(args(15), Boolean)
-        Dim bWatermarkLogo As Boolean = CType(args(16), Boolean)
+        Dim bCreateSubfolderStructure As Boolean = False
+        Dim bRemoveAttributesFromSourceFiles As Boolean = False
+        Dim bWatermarkLogo As Boolean = CType(args(15), Boolean)
         bUploadPhotosToFlickr = CType(args(4), Boolean) ' An operation can not cancel the geotagging, setting UI control values while the geotagging is still running, therefore setting values that are needed based on user interaction before geotagging implemented and stored in variables.
 
         Dim fiPhoto As IO.FileInfo = Nothing
@@ -392,8 +391,6 @@ Partial Public Class FormPhotoProperties
                             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End If
                     End Try
-                Else
-                    Process.Start("""" & ExportFileDialog1.FileName & """")
                 End If
             End If
         Catch ex As Exception
