@@ -220,10 +220,10 @@ Public MustInherit Class FileFormatKML
                 If LoadCancelled Then Return False
                 Dim photoPath As String = PhotoPaths(i)
                 photoStream = New FileStream(photoPath, FileMode.Open, FileAccess.Read)
-                ' GDI+ needs the source stream open for as long as the image is used, so
-                ' photoStream is closed only after both copies have been written from it. Embedded
-                ' color management is applied, and image data is not validated on load.
-                photo = Image.FromStream(photoStream, True, False)
+                ' The photo is read from its file: under Mono an image read from a stream holds no
+                ' EXIF property items, so it would have no date taken. photoStream is closed only
+                ' after both copies have been written.
+                photo = Image.FromFile(photoPath)
                 ' The Collection is keyed by photo path, with the date taken as the value. The
                 ' Contains check skips a path that appears twice in PhotoPaths, which would
                 ' otherwise raise a duplicate-key error.

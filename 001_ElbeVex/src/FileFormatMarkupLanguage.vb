@@ -181,8 +181,8 @@ Public MustInherit Class FileFormatMarkupLanguage
 
         newBitmap = New Bitmap(newWidth, newHeight, img.PixelFormat)
 
-        ' Use the same dpi as the original image if possible
-        newBitmap.SetResolution(img.HorizontalResolution, img.VerticalResolution)
+        ' Use the same dpi as the original image if possible (Mono reads 0 for a JPEG that gives none)
+        If img.HorizontalResolution > 0 And img.VerticalResolution > 0 Then newBitmap.SetResolution(img.HorizontalResolution, img.VerticalResolution)
 
         newGraphic = Graphics.FromImage(newBitmap)
         newGraphic.SmoothingMode = SmoothingMode.HighQuality
@@ -191,9 +191,12 @@ Public MustInherit Class FileFormatMarkupLanguage
 
         newGraphic.DrawImage(img, New Rectangle(0, 0, newBitmap.Width, newBitmap.Height), 0, 0, img.Width, img.Height, GraphicsUnit.Pixel)
 
-        ' Copy the property items
+        ' Copy the property items the platform can set (Mono's GDI+ sets none on a new bitmap)
         For Each propItem As PropertyItem In img.PropertyItems
-            newBitmap.SetPropertyItem(propItem)
+            Try
+                newBitmap.SetPropertyItem(propItem)
+            Catch ex As NotSupportedException
+            End Try
         Next
 
         Return newBitmap
