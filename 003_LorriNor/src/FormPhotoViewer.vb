@@ -1436,8 +1436,6 @@ Public Class FormPhotoViewer
                             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
                         End If
                     End Try
-                Else
-                    Process.Start("""" + ExportFileDialog1.FileName + """")  'For testing: open it in Google Earth
                 End If
             End If
         Catch ex As Exception
@@ -1683,8 +1681,8 @@ Public Class FormPhotoViewer
             pb.Zoom = ZoomPercentage / 100
             pb.Image = img
 
-            'Scroll to that point, if we're actually scrolling vertically:
-            If Not (pb.Image.Width * (ZoomPercentage / 100)) <= pb.Parent.Width And (pb.Image.Height * (ZoomPercentage / 100)) <= pb.Parent.Height Then
+            'Scroll to that point, if the zoomed picture does not fit:
+            If Not ((pb.Image.Width * (ZoomPercentage / 100)) <= pb.Parent.Width And (pb.Image.Height * (ZoomPercentage / 100)) <= pb.Parent.Height) Then
                 pb.AutoScrollPosition = New Point(iNewH, iNewV)
             End If
 
