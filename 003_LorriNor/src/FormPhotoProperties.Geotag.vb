@@ -424,7 +424,7 @@ Partial Public Class FormPhotoProperties
             KMLFile = New ExportKMZPhoto(tblLocation_Filtered_For_Photos, _
                                         i, _
                                         True, _
-                                        CType(IIf(tabPhotoProperties.TabCount > 1, GetDataSetTracks(), Nothing), TrackstickTracks), _
+                                        If(tabPhotoProperties.TabCount > 1, GetDataSetTracks(), Nothing), _
                                         True, _
                                         CStr(IIf(tabPhotoProperties.TabCount > 1, sGPSLogFileName, "")), _
                                         sSourceMetaDataTable)
