@@ -106,7 +106,14 @@ Public Class LocationsTable
                 location = CType(row("TrackstickLocation"), TrackstickLocation)
                 If Not location.PhotoPaths.Contains(photos(iPhoto).FullName) Then location.PhotoPaths.Add(photos(iPhoto).FullName)
                 row("PhotoCount") = location.PhotoPaths.Count
-                If tblPhotos IsNot Nothing Then tblPhotos.SetDataProperties(photos(iPhoto), location, FormPreferences.PhotoSetDirection)
+                If tblPhotos IsNot Nothing Then
+                    ' The photo's row keeps a location of its own photo alone, as a photo read with
+                    ' its EXIF position does; other photos matched here are not in it.
+                    Dim photoLocation As TrackstickLocation = CType(location.Clone(), TrackstickLocation)
+                    photoLocation.PhotoPaths.Clear()
+                    photoLocation.PhotoPaths.Add(photos(iPhoto).FullName)
+                    tblPhotos.SetDataProperties(photos(iPhoto), photoLocation, FormPreferences.PhotoSetDirection)
+                End If
                 iMatched += 1
             End If
             If UpdateProgressMethod IsNot Nothing Then

@@ -55,6 +55,14 @@ Public Class PhotoTests
     End Sub
 
     <Fact>
+    Public Sub PhotosMatchedToOneLocationAreEachListedOnceWithTheirLocations()
+        Dim first As FileInfo = Photo(T0.AddMinutes(10)), second As FileInfo = Photo(T0.AddMinutes(10).AddSeconds(20))
+        Dim tblPhotos As PhotosTable = Nothing
+        Assert.Equal(2, LocationOf(Match(2, {first, second}, tblPhotos), second).PhotoPaths.Count)
+        Assert.Equal({first.FullName, second.FullName}, tblPhotos.GetPhotosLocations(TimeSpan.Zero, False).Cast(Of TrackstickLocation).SelectMany(Function(location) location.PhotoPaths))
+    End Sub
+
+    <Fact>
     Public Sub WithoutAThresholdAPhotoMatchesTheClosestLocationHoweverFar()
         Dim farAfter As FileInfo = Photo(T0.AddHours(3))
         Dim tblPhotos As PhotosTable = Nothing
