@@ -1102,7 +1102,7 @@ Partial Public Class TrackstickLocations
     ''' </summary>
     Public ReadOnly Property MaxSpeed() As Integer
         Get
-            Return CType(Me.tlMaxSpeed.GetSpeed, Integer)
+            Return Val(Me.tlMaxSpeed.GetSpeed(False))
         End Get
     End Property
 
@@ -1114,13 +1114,13 @@ Partial Public Class TrackstickLocations
 
     Public ReadOnly Property MaxTemp() As Double
         Get
-            Return CType(Me.tlMaxTemp.GetTemperature, Double)
+            Return CType(Me.tlMaxTemp.GetTemperature(False), Double)
         End Get
     End Property
 
     Public ReadOnly Property MinTemp() As Double
         Get
-            Return CType(Me.tlMinTemp.GetTemperature, Double)
+            Return CType(Me.tlMinTemp.GetTemperature(False), Double)
         End Get
     End Property
 

@@ -70,10 +70,9 @@ Public Class TrackstickLocationsFilter
         Motion = "All"
         PhotosOnly = False
         GreaterThanOrLessThanChecked = False
-        ' Comparison modes are kept as display text. The single-bound default is "Greater Than"
-        ' and the paired defaults are "... or equal to", with different casing, so any code that
-        ' tests these values has to match the exact strings.
-        GreaterThanOrLessThan = "Greater Than"
+        ' Comparison modes are kept as the display text of the filter combo boxes, so any code
+        ' that tests these values has to match those exact strings.
+        GreaterThanOrLessThan = "Greater than"
         GreaterThanOrLessThanVal = 0
         GreaterThanAndLessThanChecked = False
         GreaterThan = "Greater than or equal to"
@@ -83,7 +82,7 @@ Public Class TrackstickLocationsFilter
         GPSFix = "All"
         RecordNumAllChecked = True
         RecordNumGTorLTChecked = False
-        RecordNumGTorLT = "Greater Than"
+        RecordNumGTorLT = "Greater than"
         ' Record-number bounds start at 1 while speed and temperature bounds start at 0.
         RecordNumGTorLTVal = 1
         RecordNumGTAndLTChecked = False
@@ -93,7 +92,7 @@ Public Class TrackstickLocationsFilter
         RecordNumLTVal = 1
         TempAllChecked = True
         TempGTorLTChecked = False
-        TempGTorLT = "Greater Than"
+        TempGTorLT = "Greater than"
         TempGTorLTVal = 0
         TempGTAndLTChecked = False
         TempGT = "Greater than or equal to"
@@ -119,7 +118,7 @@ Public Class TrackstickLocationsFilter
 
 
         GreaterThanOrLessThanChecked = False
-        GreaterThanOrLessThan = "Greater Than"
+        GreaterThanOrLessThan = "Greater than"
         GreaterThanOrLessThanVal = 0
         GreaterThanAndLessThanChecked = False
         GreaterThan = "Greater than or equal to"
@@ -129,7 +128,7 @@ Public Class TrackstickLocationsFilter
         GPSFix = "All"
         RecordNumAllChecked = True
         RecordNumGTorLTChecked = False
-        RecordNumGTorLT = "Greater Than"
+        RecordNumGTorLT = "Greater than"
         RecordNumGTorLTVal = 1
         RecordNumGTAndLTChecked = False
         RecordNumGT = "Greater than or equal to"
@@ -138,7 +137,7 @@ Public Class TrackstickLocationsFilter
         RecordNumLTVal = 1
         TempAllChecked = True
         TempGTorLTChecked = False
-        TempGTorLT = "Greater Than"
+        TempGTorLT = "Greater than"
         TempGTorLTVal = 0
         TempGTAndLTChecked = False
         TempGT = "Greater than or equal to"

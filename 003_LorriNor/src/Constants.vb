@@ -160,4 +160,20 @@ Module Constants
         End If
     End Sub
 
+    Public Delegate Function DelegateSharedMessageBox(ByVal owner As System.Windows.Forms.IWin32Window, ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon) As DialogResult
+
+    ''' <summary>
+    ''' Shows a message box on the thread of the program's windows, also when called from a worker:
+    ''' MessageBox.Show is marshalled there with Invoke (through the owner, else the first open
+    ''' window), and the caller waits until the box is closed.
+    ''' </summary>
+    Public Function SharedMainThreadMessageBox(ByVal owner As System.Windows.Forms.IWin32Window, ByVal text As String, ByVal caption As String, ByVal buttons As System.Windows.Forms.MessageBoxButtons, ByVal icon As System.Windows.Forms.MessageBoxIcon) As System.Windows.Forms.DialogResult
+        Dim action As DelegateSharedMessageBox = AddressOf System.Windows.Forms.MessageBox.Show
+        Dim ctlInvoker As Control = TryCast(owner, Control)
+        If ctlInvoker Is Nothing AndAlso Application.OpenForms.Count > 0 Then ctlInvoker = Application.OpenForms(0)
+
+        If ctlInvoker IsNot Nothing AndAlso ctlInvoker.InvokeRequired Then Return ctlInvoker.Invoke(action, owner, text, caption, buttons, icon)
+        Return action(owner, text, caption, buttons, icon)
+    End Function
+
 End Module

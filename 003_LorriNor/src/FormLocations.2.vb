@@ -373,8 +373,6 @@ Partial Public Class FormLocations
       .SortMode = DataGridViewColumnSortMode.NotSortable
       ' Every cell shows the column's Text, the preferred map label, instead of the bound MapLink
       ' value. The URL to open is read from the hidden MapLinkURL column.
-      .UseColumnTextForLinkValue = True
-      .Text = FormPreferences.GetMapLinkLabel()
       .Name = "MapLink"
     End With
     With MapLink.DefaultCellStyle
@@ -382,6 +380,9 @@ Partial Public Class FormLocations
       .NullValue = "----"
     End With
     dgvDataGridView.Columns.Add(MapLink)
+    ' Set once the column is in the grid: Mono's setters walk the grid's rows.
+    MapLink.UseColumnTextForLinkValue = True
+    MapLink.Text = FormPreferences.GetMapLinkLabel()
     dgvDataGridView.Columns(dgvDataGridView.Columns.Count - 1).DisplayIndex = dgvDataGridView.Columns.Count - 1
 
     ' MapLinkURL
@@ -545,8 +546,8 @@ Partial Public Class FormLocations
         If TypeOf dgvDataGridView.Columns(e.ColumnIndex) Is DataGridViewLinkColumn Then
           If Not e.RowIndex = -1 Then
             If TypeOf dgvDataGridView.DataSource Is DataView Then
-              ' A link whose value is "Back" returns to the parent rows instead of opening a map.
-              Select Case dgvDataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+              ' A link that shows "Back" returns to the parent rows instead of opening a map.
+              Select Case dgvDataGridView.Rows(e.RowIndex).Cells(e.ColumnIndex).FormattedValue
                 Case "Back"
                   Me.NavigateToParentRows()
                 Case Else

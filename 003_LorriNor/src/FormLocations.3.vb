@@ -20,12 +20,12 @@ Partial Public Class FormLocations
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .Text = "Back"
-            ' Every row shows the column text "Back" as its link, since the column is not bound to
-            ' any data.
-            .UseColumnTextForLinkValue = True
         End With
         dgvDataGridView.Columns.Add(dgvlcBack)
+        ' Every row shows the column text "Back" as its link, since the column is not bound to
+        ' any data. Both are set once the column is in the grid: Mono's setters walk its rows.
+        dgvlcBack.UseColumnTextForLinkValue = True
+        dgvlcBack.Text = "Back"
 
         Dim dgvtbcTrackNumber As New DataGridViewTextBoxColumn
         With dgvtbcTrackNumber
@@ -149,10 +149,10 @@ Partial Public Class FormLocations
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .Text = "Back"
-            .UseColumnTextForLinkValue = True
         End With
         dgvDataGridView.Columns.Add(dgvlcBack)
+        dgvlcBack.UseColumnTextForLinkValue = True
+        dgvlcBack.Text = "Back"
 
         Dim dgvtbcRouteNumber As New DataGridViewTextBoxColumn
         With dgvtbcRouteNumber
@@ -410,10 +410,10 @@ Partial Public Class FormLocations
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .Text = "Back"
-            .UseColumnTextForLinkValue = True
         End With
         dgvDataGridView.Columns.Add(dgvlcBack)
+        dgvlcBack.UseColumnTextForLinkValue = True
+        dgvlcBack.Text = "Back"
 
         Dim dgvtbcDate As New DataGridViewTextBoxColumn
         With dgvtbcDate
@@ -524,7 +524,7 @@ Partial Public Class FormLocations
         ' the UI thread blocks here.
         LoadLocationsManualEvent.WaitOne()
 
-        statusForm = New FormStatus(Me.MdiParent, Nothing)
+        statusForm = New FormStatus(Me.MdiParent, CType(Nothing, System.ComponentModel.BackgroundWorker))
         statusForm.lblDescription.Text = "Creating Routes..."
         statusForm.sprgProgress.Value = 0
         statusForm.sprgProgress.Maximum = 1

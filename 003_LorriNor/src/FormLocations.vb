@@ -76,13 +76,12 @@ Partial Public Class FormLocations
     ''' </summary>
     Private WindowStateBeforeClosing As FormWindowState
     ''' <summary>
-    ''' An Integer field starts at 0, which is also a valid row index. A fresh form therefore reads
-    ''' as if row 0 had already been selected.
+    ''' The row each grid last entered; -1 (no row) on a fresh form and after the rows change.
     ''' </summary>
-    Private dgvLocationsPrevRowIndex As Integer
-    Private dgvTrackLocationsPrevRowIndex As Integer
-    Private dgvRouteLocationsPrevRowIndex As Integer
-    Private dgvDateLocationsPrevRowIndex As Integer
+    Private dgvLocationsPrevRowIndex As Integer = -1
+    Private dgvTrackLocationsPrevRowIndex As Integer = -1
+    Private dgvRouteLocationsPrevRowIndex As Integer = -1
+    Private dgvDateLocationsPrevRowIndex As Integer = -1
 
     'Geotaging Photos
     Private sGeotaggingPhotoName As String

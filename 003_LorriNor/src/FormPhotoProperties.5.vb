@@ -125,13 +125,13 @@ Partial Public Class FormPhotoProperties
 
     End Sub
 
-    Public Function GetTrackRow(ByVal TrackNumber As Integer, ByVal Track As TrackstickTrack) As Object()
+    Public Shared Function GetTrackRow(ByVal TrackNumber As Integer, ByVal Track As TrackstickTrack) As Object()
 
         Dim strFormatTimestamp As String
         Dim first, last As TrackstickLocation
         ' The preference decides whether the range starts at the power-on record or at the first
-        ' recorded location.
-        If FormPreferences.DisplayPowerOnRecords Then
+        ' recorded location; a track of a power-on record alone starts there.
+        If FormPreferences.DisplayPowerOnRecords Or Track.First Is Nothing Then
             first = Track.PowerOn
         Else
             first = Track.First
