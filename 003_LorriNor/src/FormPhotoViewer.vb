@@ -130,9 +130,11 @@ Public Class FormPhotoViewer
         End If
 
         ' RunWorkerAsync throws while a worker is busy, so this waits for the cancelled run to end
-        ' before restarting. The other view initializers do the same.
-        Do
-        Loop Until InitializeSingleView.IsBusy = False
+        ' before restarting, pumping messages: a worker is busy until its completion has run on
+        ' this thread. The other view initializers do the same.
+        Do While InitializeSingleView.IsBusy
+            Application.DoEvents()
+        Loop
 
         If CurrPhotoPaths.Count > 0 Then
             ' Every rebuild starts again from the first photo.
@@ -147,8 +149,9 @@ Public Class FormPhotoViewer
             FilmstripViewLoader.CancelAsync()
         End If
 
-        Do
-        Loop Until FilmstripViewLoader.IsBusy = False
+        Do While FilmstripViewLoader.IsBusy
+            Application.DoEvents()
+        Loop
 
         'removes the connection between the pics and the PictureBoxes:
         FilmStrip1.RemoveAllPictures()
@@ -844,8 +847,9 @@ Public Class FormPhotoViewer
             ListViewLoader.CancelAsync()
         End If
 
-        Do
-        Loop Until ListViewLoader.IsBusy = False
+        Do While ListViewLoader.IsBusy
+            Application.DoEvents()
+        Loop
 
         If CurrPhotoPaths.Count > 0 Then
             Me.Refresh()
@@ -1221,6 +1225,7 @@ Public Class FormPhotoViewer
             InitializeFormWorker.CancelAsync()
         End If
         Do While InitializeFormWorker.IsBusy
+            Application.DoEvents()
         Loop
         InitializeFormWorker.RunWorkerAsync()
     End Sub
@@ -1319,8 +1324,9 @@ Public Class FormPhotoViewer
             ThumbnailViewLoader.CancelAsync()
         End If
 
-        Do
-        Loop Until ThumbnailViewLoader.IsBusy = False
+        Do While ThumbnailViewLoader.IsBusy
+            Application.DoEvents()
+        Loop
 
         ThumbnailPanel1.RemoveAllPictures()
 
