@@ -46,6 +46,10 @@ Partial Public Class FormPhotoProperties
         c.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
 
         SetTracksColumnStyles(dgvTracks)
+        ' The track grids show only the columns the Set*ColumnStyles routines add: bound, Mono's
+        ' grids would make their own instead.
+        dgvTracks.AutoGenerateColumns = False
+        dgvTrackSummary.AutoGenerateColumns = False
 
         ' Initialize the datagrid's data source to the DataTable.
         dgvPhotos.DataSource = tblPhotos

@@ -15,6 +15,8 @@ Partial Public Class FormPhotoProperties
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
+            ' Wide enough for "Back" where the grid sizes the column by its bound value (Mono).
+            .MinimumWidth = 40
         End With
         dgvDataGridView.Columns.Add(cRowLink)
         cRowLink.Text = "Back"
@@ -213,7 +215,7 @@ Partial Public Class FormPhotoProperties
                 If TypeOf .DataSource Is DataView Then
                     ' The summary grid is also bound to a DataView, so its "Back" link reaches
                     ' here and returns to the track list.
-                    If .Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "Back" Then
+                    If .Rows(e.RowIndex).Cells(e.ColumnIndex).FormattedValue = "Back" Then
                         Call NavigateToParentRows()
 
                     Else

@@ -104,4 +104,15 @@ Partial Public Class FormPhotoProperties
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A link column that shows its own text shows it in every row with a value or none bound (Mono's
+    ''' cells do not take the column's UseColumnTextForLinkValue). A photo without a map link stays
+    ''' blank.
+    ''' </summary>
+    Private Sub LinkColumnText_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles dgvPhotos.CellFormatting, dgvTracks.CellFormatting, dgvTrackSummary.CellFormatting
+        If e.RowIndex < 0 Then Exit Sub
+        Dim dgvlcColumn As DataGridViewLinkColumn = TryCast(CType(sender, DataGridView).Columns(e.ColumnIndex), DataGridViewLinkColumn)
+        If dgvlcColumn IsNot Nothing AndAlso dgvlcColumn.UseColumnTextForLinkValue AndAlso (e.Value Is Nothing OrElse (Not IsDBNull(e.Value) AndAlso CStr(e.Value) <> "")) Then e.Value = dgvlcColumn.Text
+    End Sub
+
 End Class
