@@ -214,15 +214,17 @@ Partial Public Class FormLocations
 #Region "Filters"
 
     ''' <summary>
-    ''' Takes the extremes of the locations; a filter not set before starts at them: the whole date
-    ''' range, the lowest and highest record numbers and temperatures.
+    ''' Takes the extremes of the locations: a date range not in use spans them all, and a filter not
+    ''' set before starts at the lowest and highest record numbers and temperatures.
     ''' </summary>
     Private Sub SetFilterRange(ByVal filter As TrackstickLocationsFilter)
         Dim bFirst As Boolean = (filter.MaxDate = Date.MinValue)
         filter.SetMinMax(Locations)
+        If Not filter.DateRangeChecked Then
+            filter.FromDate = filter.MinDate.AddSeconds(-filter.MinDate.Second)
+            filter.ToDate = filter.MaxDate
+        End If
         If Not bFirst Then Exit Sub
-        filter.FromDate = filter.MinDate.AddSeconds(-filter.MinDate.Second)
-        filter.ToDate = filter.MaxDate
         filter.RecordNumGTorLTVal = filter.MinRecordNum
         filter.RecordNumGTVal = filter.MinRecordNum
         filter.RecordNumLTVal = filter.MaxRecordNum
