@@ -530,9 +530,9 @@ Public Class ExportHTML
             dir = "0"
             alt = "0"
         Else
-            speed = location.GetSpeed()
+            speed = location.GetSpeed(False)
             dir = location.Course
-            alt = location.GetAltitude()
+            alt = location.GetAltitude(False)
         End If
         Dim lat As String = location.Latitude
         Dim lon As String = location.Longitude

@@ -21,10 +21,10 @@ Public Class ExportKMZFlyThrough
     Public Const IMAGES_FOLDER_NAME As String = "images\GE images"
     ''' <summary>
     ''' Field initializers run right after MyBase.New, so ImagesDir is already set when the
-    ''' constructor body reads ImagesDir.FullName. The path is resolved next to the running
-    ''' executable, not the output file.
+    ''' constructor body reads ImagesDir.FullName. The path is resolved in the program's folder,
+    ''' not beside the output file.
     ''' </summary>
-    Protected ImagesDir As New IO.DirectoryInfo(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), IMAGES_FOLDER_NAME))
+    Protected ImagesDir As New IO.DirectoryInfo(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, IMAGES_FOLDER_NAME.Replace("\"c, IO.Path.DirectorySeparatorChar)))
 
     Public Sub New(ByVal locations As TrackstickLocations, _
                    ByVal Continuous As Boolean, _
@@ -1502,7 +1502,7 @@ Public Class ExportKMZFlyThrough
             ' The sign comes from Ticks and the digits from the absolute hours and minutes
             ' placed on a dummy date. For example, an offset of -5:30 gives "-05:30".
             strUTCOffset = IIf(location.UTCOffset.Ticks > 0, "+", "-") & _
-                                Format(DateSerial(1900, 1, 1).AddHours(Math.Abs(location.UTCOffset.Hours)).AddMinutes(Math.Abs(location.UTCOffset.Minutes)), "hh:mm")
+                                Format(DateSerial(1900, 1, 1).AddHours(Math.Abs(location.UTCOffset.Hours)).AddMinutes(Math.Abs(location.UTCOffset.Minutes)), "HH:mm")
         End If
 
         If (UseDateTimeEstimate = True) Then

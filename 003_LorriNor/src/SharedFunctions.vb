@@ -1,0 +1,32 @@
+''' <summary>
+''' Routines the windows share. (The export classes import this module; the date a photo was taken,
+''' which they read as DatePictureTaken_PhotoPath, is the collection that FileFormatKML fills while
+''' it saves.)
+''' </summary>
+Module SharedFunctions
+
+    ''' <summary>
+    ''' Opens an exported file in the program the system gives its type. When no program is set for
+    ''' the type (error 1155), a Google Earth file offers the Google Earth download page; any other
+    ''' failure is shown.
+    ''' </summary>
+    Public Sub LaunchExportedFile(ByVal FileName As String)
+        Try
+            Process.Start(FileName)
+        Catch ex As System.ComponentModel.Win32Exception When ex.NativeErrorCode = 1155 And IO.Path.GetExtension(FileName).ToLower = ".kmz"
+            Dim qp As New FormQuestionPrompt
+            Dim strQuestion As String = "Google Earth is required to view your recorded data." + vbNewLine + vbNewLine + _
+               "Would you like to visit the Google Earth website to download Google Earth now?" + vbNewLine
+            If qp.ShowDialog(strQuestion) = System.Windows.Forms.DialogResult.Yes Then
+                Try
+                    Process.Start("http://earth.google.com/download-earth.html")
+                Catch newex As Exception
+                    MsgBox(newex.Message, MsgBoxStyle.Exclamation)
+                End Try
+            End If
+        Catch ex As Exception
+            MsgBox("The file was saved, but it could not be opened:" & vbNewLine & FileName & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
+        End Try
+    End Sub
+
+End Module
