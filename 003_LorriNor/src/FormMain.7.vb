@@ -71,7 +71,7 @@ Partial Public Class FormMain
     Private Sub ToolStripBtnExport_EnabledChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripBtnExport.EnabledChanged
         mnuFileExport.Enabled = ToolStripBtnExport.Enabled
         ToolStripCboExportFileType.Enabled = ToolStripBtnExport.Enabled
-        If ToolStripCboExportFileType.SelectedIndex < 0 Then ToolStripCboExportFileType.SelectedIndex = ExportFileType.KMZFlyThrough
+        If ToolStripBtnExport.Enabled And ToolStripCboExportFileType.SelectedIndex < 0 Then ToolStripCboExportFileType.SelectedIndex = ExportFileType.KMZFlyThrough
     End Sub
 
     ''' <summary>
