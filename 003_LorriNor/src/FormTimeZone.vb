@@ -60,12 +60,10 @@ Public Class FormTimeZone
    End Function
 
    Private Sub FormTimeZone_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-      ' The close box counts as Cancel and only hides the form, so callers can still read Result
-      ' and TimeZone afterwards.
-      If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+      ' Any close but OK counts as Cancel. A dialog is only hidden when it closes, so callers can
+      ' still read Result and TimeZone afterwards.
+      If Me.DialogResult <> DialogResult.OK Then
          drResult = DialogResult.Cancel
-         e.Cancel = True
-         Me.Hide()
       End If
    End Sub
 
@@ -79,7 +77,7 @@ Public Class FormTimeZone
             FormPreferences.PromptForTimeZoneDownloading = Not chkDoNotAskAgain.Checked
          End If
          drResult = DialogResult.OK
-         Me.Hide()
+         Me.DialogResult = DialogResult.OK
       End If
    End Sub
 
@@ -118,6 +116,45 @@ Public Class FormTimeZone
          ' to pick one.
          cboTimeZone.SelectedIndex = -1
          chkAutoAdjustDaylightSavings.Checked = False
+      End If
+   End Sub
+
+   ''' <summary>
+   ''' Presets the choices from a file's stored time zone, or, when it stores none (Nothing), from the
+   ''' preferences.
+   ''' </summary>
+   Public Sub SetTimeZone(ByVal TimeZone As String, ByVal AutoAdjustForDaylightSavings As Boolean)
+      ' A TSF file can carry its own time zone choice. When present it presets the
+      ' dialog; otherwise the saved preferences do.
+      If TimeZone IsNot Nothing Then
+         ' "As Recorded" is a marker value meaning the logged times are used
+         ' without a zone shift.
+         If TimeZone = "As Recorded" Then
+            optAsRecorded.Checked = True
+         Else
+            optSpecificTimeZone.Checked = True
+            cboTimeZone.SelectedItem = TimeZone
+         End If
+         chkAutoAdjustDaylightSavings.Checked = _
+                  AutoAdjustForDaylightSavings
+      Else
+         chkAutoAdjustDaylightSavings.Checked = _
+            FormPreferences.AutoAdjustForDaylightSavings
+
+         ' An empty preference means as recorded, "local" means the machine's zone,
+         ' and anything else is a zone name for the combo box.
+         If FormPreferences.TimeZone = "" Then
+            'Nothing was stored
+            optAsRecorded.Checked = True
+         ElseIf FormPreferences.TimeZone = "local" Then
+            'Local timezone was stored
+            optSpecificTimeZone.Checked = True
+            SetTimeZoneToLocalTime()
+         Else
+            'A specific timezone was stored
+            optSpecificTimeZone.Checked = True
+            cboTimeZone.SelectedItem = FormPreferences.TimeZone
+         End If
       End If
    End Sub
 
