@@ -105,7 +105,7 @@ Module Constants
         ' When the last seven characters are ".html" plus two more, all seven are dropped.
         ' Otherwise only the extension is dropped.
         If System.IO.Path.GetExtension(Strings.Left(FileName, FileName.Length - 2)) = ".html" Then
-			WebPageFileNameNoPath = Strings.Left(FileName, FileName.Length - 7)
+			WebPageFileNameNoPath = Strings.Left(System.IO.Path.GetFileName(FileName), System.IO.Path.GetFileName(FileName).Length - 7)
 		End If
         WebPageSubDirFileName = System.IO.Path.GetDirectoryName(WebPageFileName)
 		WebPageSubDirFileName = System.IO.Path.Combine(WebPageSubDirFileName, WebPageFileNameNoPath + " (Web Page)")
@@ -145,8 +145,7 @@ Module Constants
             End If
 
             If sSelectedFilter = ".*" Then
-                sFileName = System.IO.Path.Combine(IO.Path.GetDirectoryName(sFileName), IO.Path.GetFileNameWithoutExtension(sFileName) + " (Web Page)")
-                sFileName = System.IO.Path.Combine(sFileName, System.IO.Path.GetFileNameWithoutExtension(sFileName) + ".html")
+                sFileName = GetWebPageFileName(sFileName)
             End If
 
             If IO.File.Exists(sFileName) Then

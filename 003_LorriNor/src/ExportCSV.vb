@@ -222,11 +222,11 @@ Public Class ExportCSV : Inherits ExportMarkupLanguage
             csv &= location.GetMapLinkURL & ","
             ' The course direction is added to the name only when Duration is under 1.
             csv &= location.GetDateTime & " " & location.GetStatus & IIf(location.Duration < 1, " " & location.GetCourseDirection, "")
+		End If
 
 			If DeviceName <> "" Then
 				csv &= "," & DeviceName
 			End If
-		End If
 
         FileStreamWriter.WriteLine(csv)
     End Sub

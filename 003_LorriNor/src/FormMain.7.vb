@@ -237,7 +237,8 @@ Partial Public Class FormMain
 
     ''' <summary>
     ''' Argument: the download, the file name and the type (0 .tsf, then ExportFileType + 1). The
-    ''' locations are exported with the display preferences of the Options, in their own time zone.
+    ''' locations are exported with the display preferences of the Options, in the time zone chosen
+    ''' for the download.
     ''' </summary>
     Private Sub DownloadExporter_DoWork(ByVal sender As Object, ByVal e As DoWorkEventArgs) Handles DownloadExporter.DoWork
         Dim oArguments() As Object = e.Argument
@@ -252,8 +253,10 @@ Partial Public Class FormMain
         Else
             Dim tlDownload As TrackstickLocations = tsf.DataSource
             Dim tlLocations As New TrackstickLocations
+            Dim sTimeZone As String = IIf(tsf.TimeZone Is Nothing, "", tsf.TimeZone)
             tlLocations.CopyMetaData(tlDownload)
-            ApplyPreferences(tlLocations, tlDownload.UTCOffset, tlDownload.AutoAdjustForDaylightSavings)
+            tlLocations.UseLocalTimeZone = (sTimeZone = "local")
+            ApplyPreferences(tlLocations, TimeSpan.FromHours(CDbl(FormPreferences.GetTimeDiffGMT(FormPreferences.GetTimeZoneDesc(sTimeZone)))), tsf.AutoAdjustForDaylightSavings)
             For i As Integer = 0 To tlDownload.Count - 1
                 tlLocations.Add(tlDownload(i), False)
             Next
@@ -356,7 +359,7 @@ Partial Public Class FormMain
             If frmUpdatePrompt Is Nothing Then frmUpdatePrompt = New FormQuestionPrompt
             If frmUpdatePrompt.ShowDialog(UPDATE_SOFTWARE_MESSAGE) = DialogResult.Yes Then
                 Try
-                    Process.Start(CStr(e.Result))
+                    OpenWithSystem(CStr(e.Result))
                 Catch ex As Exception
                     MsgBox("The download page could not be opened:" & vbNewLine & e.Result & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
                 End Try
@@ -376,7 +379,7 @@ Partial Public Class FormMain
     Private Sub mnuHelpTrackstickUserGuide_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuHelpTrackstickUserGuide.Click, ToolStripBtnHelp.Click
         Dim sUserGuide As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, MISC_FOLDER_NAME, USER_GUIDE_FILE_NAME)
         Try
-            Process.Start(sUserGuide)
+            OpenWithSystem(sUserGuide)
         Catch ex As Exception
             MsgBox("The user guide could not be opened:" & vbNewLine & sUserGuide & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
         End Try
@@ -385,7 +388,7 @@ Partial Public Class FormMain
     Private Sub mnuContactTrackstickSupport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContactTrackstickSupport.Click
         Dim sMailTo As String = "mailto:" & SUPPORT_MAIL_ADDRESS & "?subject=" & Uri.EscapeDataString(My.Application.Info.ProductName & " " & My.Application.Info.Version.ToString)
         Try
-            Process.Start(sMailTo)
+            OpenWithSystem(sMailTo)
         Catch ex As Exception
             MsgBox("No mail program could be opened. Write to " & SUPPORT_MAIL_ADDRESS & "." & vbNewLine & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
         End Try

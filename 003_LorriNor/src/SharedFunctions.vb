@@ -6,20 +6,32 @@
 Module SharedFunctions
 
     ''' <summary>
+    ''' Hands a file or a link to the program the system opens it with. Under Mono on Linux the
+    ''' shell cannot open documents or links itself, so xdg-open is asked there.
+    ''' </summary>
+    Public Sub OpenWithSystem(ByVal FileNameOrLink As String)
+        Try
+            Process.Start(FileNameOrLink)
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            Process.Start("xdg-open", """" & FileNameOrLink & """")
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Opens an exported file in the program the system gives its type. When no program is set for
     ''' the type (error 1155), a Google Earth file offers the Google Earth download page; any other
     ''' failure is shown.
     ''' </summary>
     Public Sub LaunchExportedFile(ByVal FileName As String)
         Try
-            Process.Start(FileName)
-        Catch ex As System.ComponentModel.Win32Exception When ex.NativeErrorCode = 1155 And IO.Path.GetExtension(FileName).ToLower = ".kmz"
+            OpenWithSystem(FileName)
+        Catch ex As System.ComponentModel.Win32Exception When ex.NativeErrorCode = 1155 AndAlso IO.Path.GetExtension(FileName).ToLower = ".kmz"
             Dim qp As New FormQuestionPrompt
             Dim strQuestion As String = "Google Earth is required to view your recorded data." + vbNewLine + vbNewLine + _
                "Would you like to visit the Google Earth website to download Google Earth now?" + vbNewLine
             If qp.ShowDialog(strQuestion) = System.Windows.Forms.DialogResult.Yes Then
                 Try
-                    Process.Start("http://earth.google.com/download-earth.html")
+                    OpenWithSystem("http://earth.google.com/download-earth.html")
                 Catch newex As Exception
                     MsgBox(newex.Message, MsgBoxStyle.Exclamation)
                 End Try

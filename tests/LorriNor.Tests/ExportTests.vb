@@ -5,8 +5,8 @@ Imports Xunit
 Public Class ExportTests
 
     ''' <summary>
-    ''' Each export type of the locations window writes three locations as its format, with their
-    ''' coordinates.
+    ''' Each export type of the locations window writes three locations and a power-on as its
+    ''' format, with the locations' coordinates.
     ''' </summary>
     <Theory>
     <InlineData(LorriNor.FormMain.ExportFileType.KMZFlyThrough)>
@@ -24,7 +24,8 @@ Public Class ExportTests
         locations.FirmwareVersion = 3.07
         locations.SoftwareName = "LorriNor"
         locations.Add(Join(Record(1, t0, 45.51234, -75.25678, 13.3, 90, 80), Record(2, t0.AddMinutes(1), 45.52345, -75.26789, 20, 90, 85),
-                           Record(3, t0.AddMinutes(2), 45.53456, -75.2789, 0, 90, 90, durationMinutes:=5), New Byte() {&HFF, &HFF, &HFF, &HFF}), False)
+                           Record(3, t0.AddMinutes(2), 45.53456, -75.2789, 0, 90, 90, durationMinutes:=5), Record(4, t0.AddMinutes(9), 0, 0),
+                           New Byte() {&HFF, &HFF, &HFF, &HFF}), False)
         locations.SoftwareVersion = New Version(2, 0, 1, 0)
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))
         Dim fileName As String = IO.Path.Combine(folder, "trip (Web Page)", "trip." & {"kmz", "kmz", "kmz", "html", "rtf", "csv", "gpx"}(ExportType))
@@ -52,7 +53,7 @@ Public Class ExportTests
             Case LorriNor.FormMain.ExportFileType.CSV
                 text = IO.File.ReadAllText(fileName)
                 Dim rows() As String = text.Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
-                Assert.Equal(4, rows.Length)
+                Assert.Equal(5, rows.Length)
                 Assert.StartsWith("Record,Date,Latitude,Longitude,", rows(0))
                 Assert.All(rows, Sub(row) Assert.Equal(rows(0).Split(","c).Length, row.Split(","c).Length))
             Case Else
