@@ -15,12 +15,12 @@ Partial Public Class FormPhotoProperties
             .AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
             .DataPropertyName = ""
             .SortMode = DataGridViewColumnSortMode.NotSortable
-            .Text = "Back"
-            ' The link shows the column text "Back" instead of a bound value. The click handler
-            ' compares the cell value with "Back", so both strings must match.
-            .UseColumnTextForLinkValue = True
         End With
         dgvDataGridView.Columns.Add(cRowLink)
+        cRowLink.Text = "Back"
+        ' The link shows the column text "Back" instead of a bound value. The click handler
+        ' compares the cell value with "Back", so both strings must match.
+        cRowLink.UseColumnTextForLinkValue = True
 
         Dim cTrackNumber As New DataGridViewTextBoxColumn
         With cTrackNumber
@@ -125,13 +125,13 @@ Partial Public Class FormPhotoProperties
 
     End Sub
 
-    Public Function GetTrackRow(ByVal TrackNumber As Integer, ByVal Track As TrackstickTrack) As Object()
+    Public Shared Function GetTrackRow(ByVal TrackNumber As Integer, ByVal Track As TrackstickTrack) As Object()
 
         Dim strFormatTimestamp As String
         Dim first, last As TrackstickLocation
         ' The preference decides whether the range starts at the power-on record or at the first
-        ' recorded location.
-        If FormPreferences.DisplayPowerOnRecords Then
+        ' recorded location; a track of a power-on record alone starts there.
+        If FormPreferences.DisplayPowerOnRecords Or Track.First Is Nothing Then
             first = Track.PowerOn
         Else
             first = Track.First
