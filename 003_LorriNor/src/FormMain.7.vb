@@ -44,6 +44,9 @@ Partial Public Class FormMain
         If Not TypeOf Me.ActiveMdiChild Is FormLocations Then Exit Sub
         Dim frmLocations As FormLocations = CType(Me.ActiveMdiChild, FormLocations)
         Dim eExportType As ExportFileType = CType(ToolStripCboExportFileType.SelectedIndex, ExportFileType)
+        ' Nothing while the window is still loading its locations.
+        Dim oDataSource As Object = frmLocations.GetExportDataSource()
+        If oDataSource Is Nothing Then Exit Sub
 
         ExportFileDialog1.FileName = ""
         If ExportFileDialog1.ShowDialog(Me) <> DialogResult.OK OrElse ExportFileDialog1.FileName = "" Then Exit Sub
@@ -54,7 +57,7 @@ Partial Public Class FormMain
         Dim bSaved As Boolean = False
         Cursor = Cursors.WaitCursor
         Try
-            bSaved = ExportFile(frmLocations.GetExportDataSource(), eExportType, sFileName)
+            bSaved = ExportFile(oDataSource, eExportType, sFileName)
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         Finally
