@@ -93,7 +93,7 @@ Partial Public Class FormPhotoProperties
                         IO.Directory.CreateDirectory(dirOutput.FullName)
                     End If
 
-                    Dim diGELogo As New IO.DirectoryInfo(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "images\GE images"))
+                    Dim diGELogo As New IO.DirectoryInfo(IO.Path.Combine(IO.Path.GetDirectoryName(Application.ExecutablePath), "images", "GE images"))
                     Dim imgWatermark As Image = Nothing
                     If FormPreferences.WatermarkLogoWhenGeotagging <> FormPreferences.optDoNotWatermark.Name Then imgWatermark = System.Drawing.Image.FromFile(IO.Path.Combine(diGELogo.FullName, "GELogo.png"))
                     Dim logoWatermarkPosition As EXIF.LogoWatermarkPosition
