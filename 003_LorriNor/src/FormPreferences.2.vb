@@ -113,6 +113,13 @@ Partial Class FormPreferences
         lblRouteThreshold.Text = CStr(trbarRouteThreshold.Value)
     End Sub
 
+    Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
+        Using dlgFolder As New FolderBrowserDialog
+            dlgFolder.SelectedPath = txtDefaultDirectory.Text
+            If dlgFolder.ShowDialog(Me) = DialogResult.OK Then txtDefaultDirectory.Text = dlgFolder.SelectedPath
+        End Using
+    End Sub
+
     Private Sub lblMinSensitivity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMinSensitivity.Click
         trbarRouteThreshold.Value = trbarRouteThreshold.Minimum
     End Sub
