@@ -2,6 +2,9 @@ Imports System.Windows.Forms
 Imports Trackstick_IO.UnitsOfMeasurement
 Imports Xunit
 
+' Mono's Windows Forms does not take forms on several threads at once, so test classes run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class StartTests
 
     <Fact>
