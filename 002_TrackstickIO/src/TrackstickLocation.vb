@@ -887,18 +887,7 @@ Partial Public Class TrackstickLocation
 	''' </summary>
 	Public ReadOnly Property GetDuration() As String
 		Get
-			Dim iHr As Integer
-			Select Case eDurationUnit
-				Case UnitsOfMeasurement.DurationUnit.Minutes
-					Return Me.Duration & " min"
-				Case UnitsOfMeasurement.DurationUnit.HoursMinutes
-					' For example, 135 minutes gives "2 hr 15 min" and 45 minutes gives "45
-					' min". The hours part is left out when it is zero.
-					iHr = Me.Duration \ 60
-					Return IIf(iHr > 0, iHr & " hr ", "") & (Me.Duration Mod 60) & " min"
-				Case Else
-					Return Me.Duration & " min"
-			End Select
+			Return TrackstickLocations.FormatDuration(Me.Duration, eDurationUnit)
 		End Get
 	End Property
 

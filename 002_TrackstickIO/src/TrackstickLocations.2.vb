@@ -70,7 +70,8 @@ Partial Public Class TrackstickLocations
     End Function
 
     ''' <summary>
-    ''' Prints minutes as TrackstickLocation.GetDuration does: "135 min" or "2 hr 15 min".
+    ''' Prints minutes in a duration unit, for a location, a track or a route: 135 minutes gives
+    ''' "135 min" or "2 hr 15 min", and 45 minutes "45 min" (the hours are left out when zero).
     ''' </summary>
     Friend Shared Function FormatDuration(ByVal minutes As Integer, ByVal unit As DurationUnit) As String
         If unit = DurationUnit.HoursMinutes Then Return IIf(minutes \ 60 > 0, (minutes \ 60) & " hr ", "") & (minutes Mod 60) & " min"
