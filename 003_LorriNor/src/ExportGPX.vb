@@ -51,6 +51,7 @@ Public Class ExportGPX
     ''' </summary>
     ''' <returns>Returns the file header.</returns>
     Protected Overrides Function GetLocationsHeader() As String
+        Dim softVersion As New System.Version(Application.ProductVersion)
         ' The file header.
         Dim sHeader As String = "<?xml version=""1.0""?>" & vbCrLf
 

@@ -695,7 +695,7 @@ Public Class ExportHTML
         Dim srchlocations As TrackstickLocations = locations.GetStops
         For i = 0 To srchlocations.Count - 1
             Dim l As TrackstickLocation = srchlocations.Item(i)
-            ' Only stops whose PowerChange is Power_Running get a marker.
+            ' Only stops whose PowerChange is None (no power change) get a marker.
             If l.PowerChange = TrackstickLocation.PowerState.None Then
                 mm = DatePart(DateInterval.Month, l.DateTime)
                 dd = DatePart(DateInterval.Day, l.DateTime)

@@ -174,7 +174,7 @@ Public Class ExportKMZFlyThrough
 
     ''' <summary>
     ''' Writes one Placemark for a location. The position rows, LookAt and Point appear only
-    ''' when PowerChange is ON_. Any other power state gives a placemark with a record number,
+    ''' when PowerChange is None (no power change). A power on or off gives a placemark with a record number,
     ''' an optional temperature row, an icon and no geometry.
     ''' </summary>
     Protected Overridable Sub WritePlacemark(ByVal location As TrackstickLocation, ByVal visible As Boolean)

@@ -248,7 +248,7 @@ Public Class ExportRTF
                 location.Temperature <= TrackstickLocation.MAX_TEMP Then
                 'Add the temp info (if correct,
                 'remember the Trackstick does not always stores correct temp)
-                strReturn &= "Temp:\tab  " & location.GetTemperature(True) & "\par" & vbNewLine
+                strReturn &= "Temp:\tab  " & location.GetTemperature(True).Replace(Chr(176), "\'b0") & "\par" & vbNewLine
                 strReturn &= "\par" & vbNewLine
             End If
             ' Writes an RTF field. \fldinst holds the HYPERLINK target and \fldrslt holds the

@@ -38,16 +38,6 @@ Public Class Flickr
     End Function
 
     ''' <summary>
-    ''' The user that token belongs to; an empty or unknown token raises FlickrApiException 98.
-    ''' </summary>
-    Public Function AuthCheckToken(ByVal token As String) As Auth
-        SyncLock StoreLock
-            Dim xAccount As XElement = AccountByToken(token)
-            Return New Auth(token, New FoundUser(xAccount.@id, xAccount.@username))
-        End SyncLock
-    End Function
-
-    ''' <summary>
     ''' Keeps a copy of the file as a new photo of the user and returns the photo's id. A free
     ''' account may not pass its monthly allowance (FlickrApiException 6); an empty file raises 4.
     ''' </summary>

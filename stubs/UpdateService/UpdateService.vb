@@ -1,7 +1,7 @@
 ' Stand-in for the update web service (namespace http://www.calmeren.com/) that the client com.calmeren.www.LorriNor in 003_LorriNor/src/com/calmeren/www/Reference.2.vb calls.
 
 ''' <summary>
-''' Serves the client's three operations, HelloWorld, GetLatestVersionNumber and GetDownloadPath,
+''' Serves the two operations of the client that the program calls, GetLatestVersionNumber and GetDownloadPath,
 ''' as SOAP 1.1 document/literal wrapped calls over HTTP on 127.0.0.1 (and localhost), answering
 ''' from the command line:
 ''' UpdateService.exe --version X.Y.Z.W --download URL [--port N] (port 8731 unless given).
@@ -101,8 +101,6 @@ Module UpdateService
 
         Dim sResult As String
         Select Case sOperation
-            Case "HelloWorld"
-                sResult = "Hello World"
             Case "GetLatestVersionNumber"
                 sResult = sLatestVersionNumber
             Case "GetDownloadPath"

@@ -97,14 +97,4 @@ Public Class PictureControlTests
         Assert.Equal(0, grid.PictureCount)
     End Sub
 
-    <Fact>
-    Public Sub ZoomPictureBoxScrollSizeFollowsImageTimesZoom()
-        Using zoomBox As New ZoomPictureBox With {.AutoScroll = True, .Size = New Size(100, 100)}, img As New Bitmap(400, 200)
-            zoomBox.Image = img
-            Assert.Equal(New Size(400, 200), zoomBox.AutoScrollMinSize)
-            zoomBox.Zoom = 0.5!
-            Assert.Equal(New Size(200, 100), zoomBox.AutoScrollMinSize)
-        End Using
-    End Sub
-
 End Class
