@@ -36,11 +36,13 @@ Public Class FileFormatTSF
     Private baRecords() As Byte
 
     ''' <summary>
-    ''' Reads a .tsf file: its properties, then its locations.
+    ''' Reads a .tsf file: its properties, then its locations. A file without the properties header
+    ''' is not a .tsf file and raises InvalidDataException.
     ''' </summary>
     Public Sub New(ByVal FileName As String)
         Dim bytes() As Byte = IO.File.ReadAllBytes(FileName)
         Dim iRecordsStart As Integer = ReadProperties(bytes)
+        If iRecordsStart = 0 Then Throw New IO.InvalidDataException(FileName & " cannot be opened: it has no .tsf header.")
         baRecords = New Byte(bytes.Length - iRecordsStart - 1) {}
         Array.Copy(bytes, iRecordsStart, baRecords, 0, baRecords.Length)
 

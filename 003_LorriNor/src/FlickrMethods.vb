@@ -1,5 +1,5 @@
 ''' <summary>
-''' Messages for the errors of Flickr calls.
+''' Messages for the errors of Flickr calls and the question before a sign-in.
 ''' </summary>
 Module FlickrMethods
 
@@ -19,6 +19,16 @@ Module FlickrMethods
     ''' </summary>
     Public Function MessageBox(ByVal exObj As Object, ByVal style As MsgBoxStyle, ByVal title As Object) As MsgBoxResult
         Return MsgBox(GetFlickrExceptionMessage(CType(exObj, Exception)), style, title)
+    End Function
+
+    ''' <summary>
+    ''' Asks the user's leave before a Flickr user signs in; True when given.
+    ''' </summary>
+    Public Function ConfirmFlickrSignIn() As Boolean
+        Dim sMsg As String = My.Application.Info.ProductName & " requires permission to connect to your Flickr account." & vbNewLine & vbNewLine & _
+            "Press OK to visit the Flickr website and login to your account to grant permission."
+
+        Return MsgBox(sMsg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Information) = MsgBoxResult.Ok
     End Function
 
 End Module

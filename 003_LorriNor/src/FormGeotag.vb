@@ -233,13 +233,7 @@ Public Class FormGeotag
     Private Sub AddNewFlickrUser()
         Dim frmAuth As New FormFlickrAuthenticate
 
-        Dim sMsg As String = My.Application.Info.ProductName & " requires permission to connect to your Flickr account." & vbNewLine & vbNewLine & _
-            "Press OK to visit the Flickr website and login to your account to grant permission."
-
-        Dim result As MsgBoxResult
-        result = MsgBox(sMsg, MsgBoxStyle.OkCancel Or MsgBoxStyle.Information)
-
-        If result <> MsgBoxResult.Ok Then Exit Sub
+        If Not ConfirmFlickrSignIn() Then Exit Sub
         Me.Refresh()
 
         frmAuth.ShowDialog(Me)

@@ -59,21 +59,22 @@ Partial Public Class FormLocations
 
         trbarRouteThreshold.Value = Math.Max(trbarRouteThreshold.Minimum, Math.Min(trbarRouteThreshold.Maximum, FormPreferences.GetRouteThreshold))
         lblRouteThreshold.Text = CStr(trbarRouteThreshold.Value)
-        Dim sTempUnit As String = Chr(176) & IIf(FormPreferences.TemperatureUnit = UnitsOfMeasurement.TemperatureUnit.Celsius, "C", "F")
-        lblTempGTorLT.Text = sTempUnit
-        lblTempGT.Text = sTempUnit
-        lblTempLT.Text = sTempUnit
         ShowFilter(CurrLocationsFilter)
 
         LoadLocations()
     End Sub
 
     ''' <summary>
-    ''' Shows the two-step status window and loads the locations (LoadLocationsTable) in the time
-    ''' zone the file names, or the preferences when it names none.
+    ''' Labels the temperature filter in the preferences' unit, shows the two-step status window and
+    ''' loads the locations (LoadLocationsTable) in the time zone the file names, or the preferences
+    ''' when it names none.
     ''' </summary>
     Private Sub LoadLocations()
         LoadLocationsManualEvent.Reset()
+        Dim sTempUnit As String = Chr(176) & IIf(FormPreferences.TemperatureUnit = UnitsOfMeasurement.TemperatureUnit.Celsius, "C", "F")
+        lblTempGTorLT.Text = sTempUnit
+        lblTempGT.Text = sTempUnit
+        lblTempLT.Text = sTempUnit
         frmTimeZone.SetTimeZone(SourceTSF.TimeZone, SourceTSF.AutoAdjustForDaylightSavings)
         Dim args() As Object = {frmTimeZone.TimeZoneTimeSpan, frmTimeZone.chkAutoAdjustDaylightSavings.Checked}
 
@@ -114,6 +115,7 @@ Partial Public Class FormLocations
                 tlLocations.Add(source(i), False)
                 If i Mod 200 = 199 Then LoadLocationsTable.ReportProgress(CInt(50 * (i + 1) / source.Count))
             Next
+            tlLocations = ApplyStopsPreferences(tlLocations)
             Locations = tlLocations
             LoadLocationsTable.ReportProgress(50)
 
@@ -168,6 +170,16 @@ Partial Public Class FormLocations
     End Sub
 
     ''' <summary>
+    ''' The locations with the stops of Options > Advanced > Stops: grouped, then extended, within
+    ''' the box's threshold in degrees of latitude and longitude, when its check box is ticked.
+    ''' </summary>
+    Friend Shared Function ApplyStopsPreferences(ByVal locations As TrackstickLocations) As TrackstickLocations
+        If My.Settings.chkGroupStops Then locations = locations.GroupStops(My.Settings.nudGroupStops, My.Settings.nudGroupStops)
+        If My.Settings.chkExtendStops Then locations = locations.ExtendStops(My.Settings.nudExtendStops, My.Settings.nudExtendStops)
+        Return locations
+    End Function
+
+    ''' <summary>
     ''' The table of locations the window lists: a row for each location (LocationsTable) and
     ''' TempValue, the temperature as a number in the locations' unit, for the temperature filter.
     ''' </summary>
@@ -183,11 +195,13 @@ Partial Public Class FormLocations
     End Function
 
     ''' <summary>
-    ''' The temperature column and filter show only for locations that logged a temperature.
+    ''' The temperature column and filter show only when the preferences say so (Temperature
+    ''' Visible) and the locations logged a temperature.
     ''' </summary>
     Private Sub ShowTemperature()
-        If dgvLocations.Columns.Contains("Temperature") Then dgvLocations.Columns("Temperature").Visible = Locations.HasTemperature
-        tblTemperature.Visible = Locations.HasTemperature
+        Dim bShow As Boolean = My.Settings.chkTemperature And Locations.HasTemperature
+        If dgvLocations.Columns.Contains("Temperature") Then dgvLocations.Columns("Temperature").Visible = bShow
+        tblTemperature.Visible = bShow
     End Sub
 
     ''' <summary>
@@ -484,6 +498,13 @@ Partial Public Class FormLocations
             LocationsView.RowFilter = filter.RowFilter
             LocationsView.Sort = filter.Sort
             dgvLocationsPrevRowIndex = -1
+            ' The current row may keep its index and enter no row again: the photo list follows it here.
+            If dgvLocations.CurrentRow IsNot Nothing Then
+                DataGridView_RowEnter(dgvLocations, New DataGridViewCellEventArgs(0, dgvLocations.CurrentRow.Index))
+            Else
+                lstLocationPhotos.Items.Clear()
+                picLocationPhotoPreview.Image = Nothing
+            End If
         Catch ex As Exception
             SharedMainThreadMessageBox(Me.MdiParent, "Unable to filter the locations: " & vbCrLf & vbCrLf & ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
@@ -1126,6 +1147,15 @@ Partial Public Class FormLocations
         SourceTSF.TimeZone = frmTimeZone.TimeZone
         SourceTSF.AutoAdjustForDaylightSavings = frmTimeZone.chkAutoAdjustDaylightSavings.Checked
         lblTimeZoneValue.Text = SourceTSF.TimeZone
+        ReloadLocations()
+    End Sub
+
+    ''' <summary>
+    ''' Loads the locations again, in the preferences' units and the file's time zone; a window still
+    ''' loading is left to finish.
+    ''' </summary>
+    Friend Sub ReloadLocations()
+        If LoadLocationsTable.IsBusy Or LoadPhotos.IsBusy Or LoadTracksTables.IsBusy Or LoadRoutesTables.IsBusy Or LoadDatesTables.IsBusy Then Exit Sub
         dgvLocations.DataSource = Nothing
         ResetTabTables()
         LoadLocations()

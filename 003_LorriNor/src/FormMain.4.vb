@@ -26,6 +26,16 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
+    ''' Load's work runs once: under Mono, a window made again when ShowInTaskbar changes loads again.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        Static bLoaded As Boolean
+        If bLoaded Then Exit Sub
+        bLoaded = True
+        MyBase.OnLoad(e)
+    End Sub
+
+    ''' <summary>
     ''' A .tsf file named on the command line is opened, as the running instance does for the next
     ''' one (My.MyApplication).
     ''' </summary>
@@ -36,6 +46,7 @@ Partial Public Class FormMain
         frmDownloadPrompt = New FormDownloadPrompt
         frmUpdatePrompt = New FormQuestionPrompt
         frmClearMemoryPrompt = New FormQuestionPrompt
+        AddHandler Me.Controls.OfType(Of MdiClient)().First().ControlRemoved, AddressOf FormMain_MdiChildActivate
 
         For Each sArgument As String In My.Application.CommandLineArgs
             If System.IO.File.Exists(sArgument) And System.IO.Path.GetExtension(sArgument) = ".tsf" Then
@@ -76,7 +87,7 @@ Partial Public Class FormMain
             Next
         End If
         For Each child As Form In Me.MdiChildren
-            If TypeOf child Is FormLocations Then CType(child, FormLocations).SetColumnStyles()
+            If TypeOf child Is FormLocations Then CType(child, FormLocations).ReloadLocations()
         Next
         SetStartWithWindows(My.Settings.chkStartWithWindows)
     End Sub

@@ -120,6 +120,36 @@ Partial Class FormPreferences
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Add new user: signs a Flickr user in, with the user's leave, stores the user and selects it.
+    ''' </summary>
+    Private Sub btnAddNewUser_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddNewUser.Click
+        If Not ConfirmFlickrSignIn() Then Exit Sub
+        Using frmAuth As New FormFlickrAuthenticate
+            frmAuth.ShowDialog(Me)
+            If frmAuth.FlickrUserAuth Is Nothing Then Exit Sub
+            Dim sUser As String = frmAuth.FlickrUserAuth.User.Username
+            AddFlickrUser(sUser, frmAuth.FlickrUserAuth.User.UserId, frmAuth.FlickrUserAuth.Token)
+            If Not cboFlickrUsr.Items.Contains(sUser) Then cboFlickrUsr.Items.Add(sUser)
+            cboFlickrUsr.SelectedItem = sUser
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Remove user: the chosen Flickr user is no longer stored, nor the preferred user.
+    ''' </summary>
+    Private Sub btnRemoveUser_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemoveUser.Click
+        Dim sUser As String = cboFlickrUsr.Text
+        RemoveFlickerUser(sUser)
+        If sUser = FlickrUser Then FlickrUser = ""
+        cboFlickrUsr.Items.Remove(sUser)
+        cboFlickrUsr.SelectedIndex = -1
+    End Sub
+
+    Private Sub cboFlickrUsr_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFlickrUsr.SelectedIndexChanged
+        btnRemoveUser.Enabled = cboFlickrUsr.SelectedIndex >= 0
+    End Sub
+
     Private Sub lblMinSensitivity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMinSensitivity.Click
         trbarRouteThreshold.Value = trbarRouteThreshold.Minimum
     End Sub

@@ -63,7 +63,7 @@ Public Class FormatTests
     End Sub
 
     <Fact>
-    Public Sub HandWrittenTsfOpensToItsPoints()
+    Public Sub HandWrittenTsfOpensToItsPointsAndAFileWithoutTheHeaderIsRefused()
         Dim header(33) As Byte, block(33) As Byte
         header(0) = &HFF : header(1) = 32 : header(6) = 1
         header(33) = Trackstick.CheckSum(header)
@@ -79,6 +79,10 @@ Public Class FormatTests
         Assert.Equal("", tsf.PhotoDirectory)
         Assert.Equal({"1 2008-06-28T14:05:00 45.00000 -75.00000 0 0", "2 2008-06-28T14:06:00 45.01000 -75.02000 20 0"},
                      Points(CType(tsf.DataSource, TrackstickLocations)))
+
+        ' A file without the header is refused, naming the file.
+        IO.File.WriteAllText(path, "Not a track file, though named .tsf")
+        Assert.Contains(path, Assert.Throws(Of IO.InvalidDataException)(Function() New FileFormatTSF(path)).Message)
     End Sub
 
     <Fact>

@@ -10,16 +10,30 @@ Public Class LocationsTests
     ''' <summary>
     ''' A power-on, a stop, a drive, a long stop, a drive, then after a break a second day.
     ''' </summary>
+    Private Shared ReadOnly TripRecords() As Byte = Join(Record(1, T0, 0, 0),
+                                                         Record(2, T0.AddMinutes(1), 45.0, -75.0, durationMinutes:=10),
+                                                         Record(3, T0.AddMinutes(12), 45.01, -75.0, 40),
+                                                         Record(4, T0.AddMinutes(13), 45.02, -75.0, durationMinutes:=30),
+                                                         Record(5, T0.AddMinutes(44), 45.0201, -75.0001, durationMinutes:=20),
+                                                         Record(6, T0.AddMinutes(65), 45.03, -75.0, 40),
+                                                         Record(7, T0.AddDays(1), 46.0, -75.0, 40))
+
     Private Shared Function Trip() As TrackstickLocations
         Dim locations As New TrackstickLocations
-        locations.Add(Join(Record(1, T0, 0, 0),
-                           Record(2, T0.AddMinutes(1), 45.0, -75.0, durationMinutes:=10),
-                           Record(3, T0.AddMinutes(12), 45.01, -75.0, 40),
-                           Record(4, T0.AddMinutes(13), 45.02, -75.0, durationMinutes:=30),
-                           Record(5, T0.AddMinutes(44), 45.02, -75.0, durationMinutes:=20),
-                           Record(6, T0.AddMinutes(65), 45.03, -75.0, 40),
-                           Record(7, T0.AddDays(1), 46.0, -75.0, 40)), False)
+        locations.Add(TripRecords, False)
         Return locations
+    End Function
+
+    ''' <summary>
+    ''' Pumps messages until the window has listed its locations; their record numbers.
+    ''' </summary>
+    Private Shared Function Listed(ByVal frm As FormLocations) As Integer()
+        Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Do While (frm.LoadLocationsTable.IsBusy OrElse frm.dgvLocations.DataSource Is Nothing) AndAlso watch.Elapsed.TotalSeconds < 20
+            Windows.Forms.Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Return (From row As Windows.Forms.DataGridViewRow In frm.dgvLocations.Rows Select CInt(CType(row.DataBoundItem, DataRowView)("RecordNumber"))).ToArray
     End Function
 
     ''' <summary>
@@ -83,6 +97,35 @@ Public Class LocationsTests
         filter.SetMinMax(Trip)
         Assert.Equal(25, filter.MaxSpeed)
         Assert.Equal(7, filter.MaxRecordNum)
+    End Sub
+
+    ''' <summary>
+    ''' Options > Stops and Temperature Visible: a window lists the stops at one place (4 and 5) as
+    ''' one and hides the temperatures; loaded again with the options cleared and set, it lists them
+    ''' all and shows the temperatures.
+    ''' </summary>
+    <Fact>
+    Public Sub WindowGroupsStopsAndShowsTemperaturesAsTheOptionsSay()
+        Dim main As New FormMain
+        Try
+            LorriNor.My.Settings.chkGroupStops = True
+            LorriNor.My.Settings.nudGroupStops = 0.0005D
+            main.Show()
+            Dim frm As New FormLocations(New ElbeVex.FileFormatTSF(TripRecords, Trip))
+            frm.MdiParent = main
+            frm.Show()
+            Assert.Equal({1, 2, 3, 4, 6, 7}, Listed(frm))
+            Assert.False(frm.dgvLocations.Columns("Temperature").Visible)
+
+            LorriNor.My.Settings.chkGroupStops = False
+            LorriNor.My.Settings.chkTemperature = True
+            frm.ReloadLocations()
+            Assert.Equal({1, 2, 3, 4, 5, 6, 7}, Listed(frm))
+            Assert.True(frm.dgvLocations.Columns("Temperature").Visible)
+        Finally
+            LorriNor.My.Settings.Reset()
+            main.ExitApp()
+        End Try
     End Sub
 
     <Fact>
