@@ -282,6 +282,8 @@ Partial Public Class FormPhotoProperties
             Dim PhotoFileInfo As FileInfo = New System.IO.FileInfo(strPhotoFullPath)
             tabPhotoProperties.SelectedTab = tpgPhotos
             tblPhotos.AddPhoto(PhotoFileInfo, CType(Nothing, LocationsTable))
+            ' A file that is not a picture was not added (see PhotosTable.AddPhoto): nothing changes.
+            If tblPhotos.Select("PhotoPath = '" & Replace(PhotoFileInfo.FullName, "'", "''") & "'").Length = 0 Then Exit Sub
             ' Moves to the last row, where the added photo is expected. A row change raises
             ' RowEnter, which loads the preview.
             dgvPhotos.CurrentCell = dgvPhotos.Rows(dgvPhotos.Rows.Count - 1).Cells(0)

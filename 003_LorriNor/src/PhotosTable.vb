@@ -107,13 +107,17 @@ Public Class PhotosTable
       Return recordsAdded
     End Function
     Public Sub AddPhoto(ByVal photo As FileInfo, Optional tblLocationsToMatch As LocationsTable = Nothing)
-      Dim iThreshold As Integer
+      Dim iThreshold As Integer, rowData As Object()
 
       ' Duplicates, by the same key rules as AddFolder, are ignored silently.
       If Me.Select("Photo = '" & Replace(IIf(Me.UseFullPhotoPath, photo.FullName, photo.Name), "'", "''") & "'").Length > 0 Then Exit Sub
+      ' As in AddFolder, an empty array means the file could not be opened or read as an image, so
+      ' no row is added.
+      rowData = Me.GetObjectArray(photo)
+      If rowData.Length = 0 Then Exit Sub
 
       Me.BeginLoadData()
-      Me.LoadDataRow(Me.GetObjectArray(photo), True)
+      Me.LoadDataRow(rowData, True)
 
       If Not tblLocationsToMatch Is Nothing Then
         If FormPreferences.PhotoMatchClosestDateTime Then

@@ -69,4 +69,14 @@ Public Class PhotoTests
         Assert.Equal(3, LocationOf(Match(-1, {farAfter}, tblPhotos), farAfter).RecordNumber)
     End Sub
 
+    <Fact>
+    Public Sub AFileThatIsNotAPictureIsNotAdded()
+        Dim notes As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".jpg")
+        File.WriteAllText(notes, "notes")
+        Dim tblPhotos As New PhotosTable("Photos", True)
+        tblPhotos.AddPhoto(Photo(T0), CType(Nothing, LocationsTable))
+        tblPhotos.AddPhoto(New FileInfo(notes), CType(Nothing, LocationsTable))
+        Assert.Equal(1, tblPhotos.Rows.Count)
+    End Sub
+
 End Class
