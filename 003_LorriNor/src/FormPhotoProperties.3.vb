@@ -442,6 +442,11 @@ Partial Public Class FormPhotoProperties
                 tblPhotos.Rows(intCount)("Altitude") = System.DBNull.Value
                 tblPhotos.Rows(intCount)("Course") = System.DBNull.Value
                 tblPhotos.Rows(intCount)("MapLinkURL") = System.DBNull.Value
+                ' So is the photo's location, which the viewer and the Google Earth export read: it
+                ' is read again from the stripped file (element 8 of GetObjectArray), as for a photo
+                ' added without tags, and no matched location is left waiting to be geotagged.
+                tblPhotos.Rows(intCount)("TrackstickLocation") = tblPhotos.GetObjectArray(New FileInfo(photo))(8)
+                tblPhotos.Rows(intCount)("Dirty") = False
                 RemoveGeotags.ReportProgress(intCount + 1)
             Catch ex As Exception
                 Dim msg As String = "Could not remove geotag for the " & _
