@@ -9,8 +9,12 @@ Public Class ZoomPictureBox
     Private sngZoom As Single = 1
     Private imInterpolationMode As Drawing2D.InterpolationMode = Drawing2D.InterpolationMode.Default
 
+    ''' <summary>
+    ''' Painted straight onto the control, without OptimizedDoubleBuffer: under Mono a picture drawn
+    ''' unscaled over the whole back buffer (at actual size the box is the picture's size) is not drawn.
+    ''' </summary>
     Public Sub New()
-        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
+        Me.SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint Or ControlStyles.ResizeRedraw, True)
     End Sub
 
     ''' <summary>
