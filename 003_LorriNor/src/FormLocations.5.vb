@@ -56,6 +56,7 @@ Partial Public Class FormLocations
         For Each lst As ListBox In New ListBox() {lstLocationPhotos, lstTrackLocationPhotos, lstRouteLocationPhotos, lstDateLocationPhotos}
             lst.DisplayMember = "Name"
         Next
+        ShowRightAlignedNumbers(nudRecordNumGtorLT, nudRecordNumGT, nudRecordNumLT, nudTempGTorLT, nudTempGT, nudTempLT, nudGreaterThanOrLessThan, nudGreaterThan, nudLessThan)
 
         trbarRouteThreshold.Value = Math.Max(trbarRouteThreshold.Minimum, Math.Min(trbarRouteThreshold.Maximum, FormPreferences.GetRouteThreshold))
         lblRouteThreshold.Text = CStr(trbarRouteThreshold.Value)

@@ -9,30 +9,30 @@ Partial Public Class FormMain
 #Region "Start and exit"
 
     ''' <summary>
-    ''' The window starts minimized in the system tray; unless the program was started with -MIN it
-    ''' is shown. This is settled before the window exists: changing ShowInTaskbar later makes a new
-    ''' window, which loads again.
+    ''' True when the program was started with -MIN: the window then waits hidden in the system tray.
+    ''' </summary>
+    Private bStartInTray As Boolean
+
+    ''' <summary>
+    ''' The window starts maximized, or minimized in the system tray when the program was started with
+    ''' -MIN. It is in the taskbar whenever it is shown, and this is settled before the window exists:
+    ''' under Mono, changing ShowInTaskbar later makes the window again, which then stays unmapped and
+    ''' leaves dead copies of the windows and controls it holds.
     ''' </summary>
     Public Sub New()
         InitializeComponent()
-        Dim bMinimized As Boolean = False
         For Each sArgument As String In My.Application.CommandLineArgs
-            If UCase(sArgument) = "-MIN" Then bMinimized = True
+            If UCase(sArgument) = "-MIN" Then bStartInTray = True
         Next
-        If Not bMinimized Then
-            Me.ShowInTaskbar = True
-            Me.WindowState = FormWindowState.Maximized
-        End If
+        Me.ShowInTaskbar = True
+        If Not bStartInTray Then Me.WindowState = FormWindowState.Maximized
     End Sub
 
     ''' <summary>
-    ''' Load's work runs once: under Mono, a window made again when ShowInTaskbar changes loads again.
+    ''' Started with -MIN, the window leaves the screen and the taskbar once it has loaded.
     ''' </summary>
-    Protected Overrides Sub OnLoad(ByVal e As System.EventArgs)
-        Static bLoaded As Boolean
-        If bLoaded Then Exit Sub
-        bLoaded = True
-        MyBase.OnLoad(e)
+    Private Sub FormMain_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If bStartInTray Then Me.Hide()
     End Sub
 
     ''' <summary>

@@ -248,7 +248,7 @@ Public Class FormPhotoViewer
     End Sub
     ''' <summary>
     ''' Shows an image that is already loaded. Unlike the path overload, it does not set pb.Tag or
-    ''' start LoadAllOtherPictureBoxes, and it leaves pb.Zoom unchanged when the image fits.
+    ''' start LoadAllOtherPictureBoxes.
     ''' </summary>
     Private Sub LoadPicture(ByVal pb As ZoomPictureBox, ByVal img As Image, ByVal fileSizeBytes As Long, Optional ByVal SetToolTip As Boolean = True)
         ' The toolbar is locked only when the target box is visible, so filling the hidden boxes
@@ -300,6 +300,7 @@ Public Class FormPhotoViewer
                 End If
             Else
                 pb.Size = iBmpSize
+                pb.Zoom = 1
                 ToolStripComboBoxZoom.Text = "100%"
                 If ToolStripButtonActualSize.Checked = False Then
                     ToolStripButtonFit.Checked = False

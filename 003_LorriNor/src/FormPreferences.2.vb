@@ -36,6 +36,7 @@ Partial Class FormPreferences
                 ctl.Text = CStr(value)
             End If
         Next
+        ShowRightAlignedNumbers(nudMatchThreshold)
         cboFlickrUsr.Items.Clear()
         For Each sUser As String In GetFlickrUserLines().Keys
             cboFlickrUsr.Items.Add(sUser)

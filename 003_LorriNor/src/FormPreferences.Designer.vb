@@ -2471,7 +2471,7 @@ Partial Class FormPreferences
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel5.Controls.Add(Me.nudExtendStops, 0, 0)
+        Me.TableLayoutPanel5.Controls.Add(Me.nudExtendStops, 1, 0)
         Me.TableLayoutPanel5.Controls.Add(Me.chkExtendStops, 0, 0)
         Me.TableLayoutPanel5.Controls.Add(Me.Label2, 2, 0)
         Me.TableLayoutPanel5.Location = New System.Drawing.Point(2, 36)
@@ -2484,7 +2484,6 @@ Partial Class FormPreferences
         '
         'nudExtendStops
         '
-        Me.nudExtendStops.AutoSize = True
         Me.nudExtendStops.DecimalPlaces = 4
         Me.nudExtendStops.Increment = New Decimal(New Integer() {1, 0, 0, 262144})
         Me.nudExtendStops.Location = New System.Drawing.Point(134, 2)
@@ -2553,7 +2552,7 @@ Partial Class FormPreferences
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle())
-        Me.TableLayoutPanel2.Controls.Add(Me.nudGroupStops, 0, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.nudGroupStops, 1, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.chkGroupStops, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Label1, 2, 0)
         Me.TableLayoutPanel2.Location = New System.Drawing.Point(2, 15)
@@ -2566,7 +2565,6 @@ Partial Class FormPreferences
         '
         'nudGroupStops
         '
-        Me.nudGroupStops.AutoSize = True
         Me.nudGroupStops.DecimalPlaces = 4
         Me.nudGroupStops.Increment = New Decimal(New Integer() {1, 0, 0, 262144})
         Me.nudGroupStops.Location = New System.Drawing.Point(129, 2)

@@ -41,4 +41,14 @@ Module SharedFunctions
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Under Mono a NumericUpDown's text box lies under its spin buttons, which hide right-aligned
+    ''' digits. With the text box in front it is docked last and fills what the buttons leave.
+    ''' </summary>
+    Public Sub ShowRightAlignedNumbers(ByVal ParamArray Boxes() As NumericUpDown)
+        For Each nud As NumericUpDown In Boxes
+            nud.Controls.OfType(Of TextBox)().First().BringToFront()
+        Next
+    End Sub
+
 End Module

@@ -17,6 +17,7 @@ Namespace My
                 splash.Show()
                 ' Refresh paints the splash before Sleep blocks the UI thread for 2000 ms. Without
                 ' it the window may show blank.
+                Application.DoEvents()
                 splash.Refresh()
                 System.Threading.Thread.Sleep(2000)
                 splash.Close()
