@@ -133,7 +133,6 @@ Partial Public Class FormMain
     End Sub
 
     Private Sub mnuContextOpen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuContextOpen.Click
-        Me.ShowInTaskbar = True
         Me.Show()
         If Me.WindowState = FormWindowState.Minimized Then
             Me.WindowState = FormWindowState.Maximized
