@@ -153,7 +153,6 @@ Partial Class FormPhotoViewer
         '
         Me.picSingleView.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.picSingleView.AutoScroll = True
-        Me.picSingleView.AutoScrollMargin = New System.Drawing.Size(900, 310)
         Me.picSingleView.Image = Nothing
         Me.picSingleView.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         Me.picSingleView.Location = New System.Drawing.Point(52, 23)
@@ -213,7 +212,6 @@ Partial Class FormPhotoViewer
         '
         Me.picListView.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.picListView.AutoScroll = True
-        Me.picListView.AutoScrollMargin = New System.Drawing.Size(900, 199)
         Me.picListView.Image = Nothing
         Me.picListView.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         Me.picListView.Location = New System.Drawing.Point(52, 3)
@@ -297,7 +295,6 @@ Partial Class FormPhotoViewer
         '
         Me.picFilmstripView.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.picFilmstripView.AutoScroll = True
-        Me.picFilmstripView.AutoScrollMargin = New System.Drawing.Size(900, 310)
         Me.picFilmstripView.Image = Nothing
         Me.picFilmstripView.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         Me.picFilmstripView.Location = New System.Drawing.Point(49, 23)

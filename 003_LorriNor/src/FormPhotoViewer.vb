@@ -265,6 +265,7 @@ Public Class FormPhotoViewer
         Try
             pb.Visible = False
             pb.Image = Nothing
+            pb.Visible = True
 
             If SetToolTip Then ToolTip1.SetToolTip(pb, Trackstick_IO.EXIF.GetImageToolTip(img, fileSizeBytes, FormPreferences.GetDateFormat() + " " + FormPreferences.GetTimeFormat.Replace(":mm", ":mm:ss")))
 
@@ -309,7 +310,6 @@ Public Class FormPhotoViewer
             End If
 
             pb.Image = img
-            pb.Visible = True
             Me.Refresh()
 
             If pb.Visible Then
