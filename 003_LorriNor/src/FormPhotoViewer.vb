@@ -252,7 +252,7 @@ Public Class FormPhotoViewer
     ''' </summary>
     Private Sub LoadPicture(ByVal pb As ZoomPictureBox, ByVal img As Image, ByVal fileSizeBytes As Long, Optional ByVal SetToolTip As Boolean = True)
         ' The toolbar is locked only when the target box is visible, so filling the hidden boxes
-        ' of other tabs leaves it usable.
+        ' of other tabs leaves it usable; the zoom box and the fit buttons follow only the visible box.
         If pb.Visible Then
             ToolStripComboBoxZoom.Enabled = False
             ToolStripPictureNav.Enabled = False
@@ -294,16 +294,16 @@ Public Class FormPhotoViewer
                     End If
                 End If
                 pb.Zoom = iNewZoom
-                ToolStripComboBoxZoom.Text = CInt(iNewZoom * 100) & "%"
-                If ToolStripButtonFit.Checked = False Then
+                If pb.Visible Then ToolStripComboBoxZoom.Text = CInt(iNewZoom * 100) & "%"
+                If pb.Visible And ToolStripButtonFit.Checked = False Then
                     ToolStripButtonFit.Checked = True
                     ToolStripButtonActualSize.Checked = False
                 End If
             Else
                 pb.Size = iBmpSize
                 pb.Zoom = 1
-                ToolStripComboBoxZoom.Text = "100%"
-                If ToolStripButtonActualSize.Checked = False Then
+                If pb.Visible Then ToolStripComboBoxZoom.Text = "100%"
+                If pb.Visible And ToolStripButtonActualSize.Checked = False Then
                     ToolStripButtonFit.Checked = False
                     ToolStripButtonActualSize.Checked = True
                 End If
