@@ -101,6 +101,7 @@ Public MustInherit Class FileFormatMarkupLanguage
             If Not (outputStreamWriter Is Nothing) Then
                 outputStreamWriter.Flush()
                 outputStreamWriter.Close()
+                outputStreamWriter = Nothing
             End If
 
             If Not (fs Is Nothing) Then fs.Close()
@@ -179,7 +180,11 @@ Public MustInherit Class FileFormatMarkupLanguage
             Return Nothing
         End If
 
-        newBitmap = New Bitmap(newWidth, newHeight, img.PixelFormat)
+        If (img.PixelFormat And PixelFormat.Indexed) = PixelFormat.Indexed Then
+            newBitmap = New Bitmap(newWidth, newHeight, PixelFormat.Format32bppArgb)
+        Else
+            newBitmap = New Bitmap(newWidth, newHeight, img.PixelFormat)
+        End If
 
         ' Use the same dpi as the original image if possible (Mono reads 0 for a JPEG that gives none)
         If img.HorizontalResolution > 0 And img.VerticalResolution > 0 Then newBitmap.SetResolution(img.HorizontalResolution, img.VerticalResolution)
@@ -190,6 +195,7 @@ Public MustInherit Class FileFormatMarkupLanguage
         newGraphic.PixelOffsetMode = PixelOffsetMode.HighQuality
 
         newGraphic.DrawImage(img, New Rectangle(0, 0, newBitmap.Width, newBitmap.Height), 0, 0, img.Width, img.Height, GraphicsUnit.Pixel)
+        newGraphic.Dispose()
 
         ' Copy the property items the platform can set (Mono's GDI+ sets none on a new bitmap)
         For Each propItem As PropertyItem In img.PropertyItems
