@@ -42,8 +42,9 @@ Public Class TrackstickDateTime
             DateTime = pDateTime
         End Get
         Set(ByVal Value As DateTime)
-            ' A new time here leaves SystemDateTimeDiff at the value set in the constructor.
+            ' A new time here also retakes SystemDateTimeDiff against Now.
             pDateTime = Value
+            dSystemDateTimeDiff = DateDiff(DateInterval.Second, pDateTime, Now)
         End Set
     End Property
 
