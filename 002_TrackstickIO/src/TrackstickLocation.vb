@@ -649,7 +649,7 @@ Partial Public Class TrackstickLocation
 		' The sign comes from bit 6 of the first byte, which is bit 27 of the 28-bit value.
 		' The negation below uses the same 28-bit flip as the altitude decoder. The signed
 		' integer and the 6 are passed to GeodeticLatLong as they stand.
-		Dim s As Integer = byte1 >> 6
+		Dim s As Integer = (byte1 And &H7F) >> 6
 		' If the sign bit is set (1), represent as a negative value
 		If s = 1 Then l = -1 * ((l - 1) Xor &HFFFFFFF)
 		' Return the value.
@@ -1257,7 +1257,7 @@ Partial Public Class TrackstickLocation
 		Else
 			' Error, an average case where data is not parsed, report an error accordingly.
 			oReturn(iIndex) = Me.RecordNumber : iIndex += 1
-			oReturn(iIndex) = IIf((System.DateTime.Compare(DateValue(Me.GetDateTime), DateValue("01/01/1900")) = 0), DBNull.Value, Me.DateTime) : iIndex += 1
+			oReturn(iIndex) = IIf((System.DateTime.Compare(DateValue(Me.DateTime), DateValue("01/01/1900")) = 0), DBNull.Value, Me.DateTime) : iIndex += 1
 			oReturn(iIndex) = "----" : iIndex += 1
 			oReturn(iIndex) = "----" : iIndex += 1
 			oReturn(iIndex) = DBNull.Value : iIndex += 1
@@ -1383,12 +1383,13 @@ Partial Public Class TrackstickLocation
 		tsLocations.CopyMetaData(Me)
 		Dim StartDate As Date = Me.DateTime.ToShortDateString
 		Dim tlCurrent As TrackstickLocation = CType(Me.Clone(), TrackstickLocation)
-		' The first piece runs from DateTime to the following midnight. StartDate comes from
-		' the short date string, so it is midnight of that day.
-		tlCurrent.setDuration(DateDiff(DateInterval.Minute, Me.DateTime, StartDate.AddDays(1)))
+		' The first piece runs from DateTime to the following midnight, or to the end of the
+		' stay if that comes sooner. StartDate comes from the short date string, so it is
+		' midnight of that day.
+		tlCurrent.setDuration(Math.Min(Me.Duration, DateDiff(DateInterval.Minute, Me.DateTime, StartDate.AddDays(1))))
 		tsLocations.CopyMetaData(tlCurrent)
 		tsLocations.Add(tlCurrent, True)
-		' When the stay ends before that midnight, the remainder is zero or negative and the
+		' When the stay ends before that midnight, the remainder is zero and the
 		' loop adds no further pieces.
 		Dim iDurationLeft As Integer = Me.Duration - tlCurrent.Duration
 		Dim dtNext As Date = dtDate.AddMinutes(tlCurrent.Duration)
