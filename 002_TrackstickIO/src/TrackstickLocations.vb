@@ -218,11 +218,11 @@ Partial Public Class TrackstickLocations
 
         ' The first location is kept even if its temperature is out of range; after that, only an
         ' in-range temperature replaces it. The minimum below follows the same rule.
-        If tlMaxTemp Is Nothing OrElse (location.Temperature > tlMaxTemp.Temperature And location.Temperature <= TrackstickLocation.MAX_TEMP) Then
+        If tlMaxTemp Is Nothing OrElse (location.Temperature <= TrackstickLocation.MAX_TEMP And (location.Temperature > tlMaxTemp.Temperature Or (tlMaxTemp.Temperature > TrackstickLocation.MAX_TEMP And location.Temperature >= TrackstickLocation.MIN_TEMP))) Then
             tlMaxTemp = location
         End If
 
-        If tlMinTemp Is Nothing OrElse (location.Temperature < tlMinTemp.Temperature And location.Temperature >= TrackstickLocation.MIN_TEMP) Then
+        If tlMinTemp Is Nothing OrElse (location.Temperature >= TrackstickLocation.MIN_TEMP And (location.Temperature < tlMinTemp.Temperature Or (tlMinTemp.Temperature < TrackstickLocation.MIN_TEMP And location.Temperature <= TrackstickLocation.MAX_TEMP))) Then
             tlMinTemp = location
         End If
 
