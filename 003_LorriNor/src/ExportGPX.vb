@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Globalization
 Imports Trackstick_IO
 
 ''' <summary>
@@ -79,10 +80,10 @@ Public Class ExportGPX
         sHeader = sHeader & "<bounds " & vbCrLf
         ' The bounds come from the base class. Its south and west bounds are the minimums and its
         ' north and east bounds the maximums.
-        sHeader = sHeader & "minlat=""" & dLatitudeBoundSouth & """" & vbCrLf
-        sHeader = sHeader & "minlon=""" & dLongitudeBoundWest & """" & vbCrLf
-        sHeader = sHeader & "maxlat=""" & dLatitudeBoundNorth & """" & vbCrLf
-        sHeader = sHeader & "maxlon=""" & dLongitudeBoundEast & """" & vbCrLf
+        sHeader = sHeader & "minlat=""" & dLatitudeBoundSouth.ToString(CultureInfo.InvariantCulture) & """" & vbCrLf
+        sHeader = sHeader & "minlon=""" & dLongitudeBoundWest.ToString(CultureInfo.InvariantCulture) & """" & vbCrLf
+        sHeader = sHeader & "maxlat=""" & dLatitudeBoundNorth.ToString(CultureInfo.InvariantCulture) & """" & vbCrLf
+        sHeader = sHeader & "maxlon=""" & dLongitudeBoundEast.ToString(CultureInfo.InvariantCulture) & """" & vbCrLf
         sHeader = sHeader & "/>" & vbCrLf
         sHeader = sHeader & "</metadata>" & vbCrLf
 
@@ -127,14 +128,14 @@ Public Class ExportGPX
 
         Latitude = location.Latitude
         Longitude = location.Longitude
-        MarkupString = "<wpt lat=""" & latitude & """ " & _
-        "lon=""" & longitude & """>" & vbCrLf
+        MarkupString = "<wpt lat=""" & latitude.ToString(CultureInfo.InvariantCulture) & """ " & _
+        "lon=""" & longitude.ToString(CultureInfo.InvariantCulture) & """>" & vbCrLf
 
-        MarkupString = MarkupString & "<ele>" & location.Altitude & "</ele>" & vbCrLf
+        MarkupString = MarkupString & "<ele>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</ele>" & vbCrLf
         MarkupString = MarkupString & "<time>" & GetMarkupTimeStamp(location, True) & "</time>" & vbCrLf
 
-        MarkupString = MarkupString & "<magvar>" & Format(location.Course, "0.0") & "</magvar>" & vbCrLf
-        MarkupString = MarkupString & "<geoidheight>" & location.Altitude & "</geoidheight>" & vbCrLf
+        MarkupString = MarkupString & "<magvar>" & location.Course.ToString("0.0", CultureInfo.InvariantCulture) & "</magvar>" & vbCrLf
+        MarkupString = MarkupString & "<geoidheight>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</geoidheight>" & vbCrLf
         MarkupString = MarkupString & "<name><![CDATA[Rec #" & location.RecordNumber & "]]></name>" & vbCrLf
         ' When Duration is above 1 the point is a stop, so the description reports a speed of 0 in
         ' the location's unit. Any unit other than kph or mph is labelled kts.
@@ -161,16 +162,16 @@ Public Class ExportGPX
         ' and an estimated time of 10:00, the points are stamped 10:00, 10:01 and 10:02. A
         ' DurationOriginal of 1 or less skips the loop, so only the first waypoint is written.
         For index = 1 To location.DurationOriginal - 1
-            MarkupString = "<wpt lat=""" & latitude & """ " & _
-                "lon=""" & longitude & """>" & vbCrLf
+            MarkupString = "<wpt lat=""" & latitude.ToString(CultureInfo.InvariantCulture) & """ " & _
+                "lon=""" & longitude.ToString(CultureInfo.InvariantCulture) & """>" & vbCrLf
 
-            MarkupString = MarkupString & "<ele>" & location.Altitude & "</ele>" & vbCrLf
+            MarkupString = MarkupString & "<ele>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</ele>" & vbCrLf
             ' Copies take their time from DateTimeEstimate plus index minutes, converted with the
             ' location's own UTC offset. The first waypoint is stamped from the location itself.
             MarkupString = MarkupString & "<time>" & GetMarkupTimeStamp(location.DateTimeEstimate.AddMinutes(index), location.UTCOffset) & "</time>" & vbCrLf
 
-            MarkupString = MarkupString & "<magvar>" & Format(location.Course, "0.0") & "</magvar>" & vbCrLf
-            MarkupString = MarkupString & "<geoidheight>" & location.Altitude & "</geoidheight>" & vbCrLf
+            MarkupString = MarkupString & "<magvar>" & location.Course.ToString("0.0", CultureInfo.InvariantCulture) & "</magvar>" & vbCrLf
+            MarkupString = MarkupString & "<geoidheight>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</geoidheight>" & vbCrLf
             MarkupString = MarkupString & "<name><![CDATA[Rec #" & location.RecordNumber & "]]></name>" & vbCrLf
             If location.Duration > 1 Then
                 MarkupString = MarkupString & "<desc><![CDATA[0 " & _
@@ -201,14 +202,14 @@ Public Class ExportGPX
 
         Latitude = location.Latitude
         Longitude = location.Longitude
-        MarkupString = "<" & WaypointTag & " lat=""" & latitude & """ " & _
-        "lon=""" & longitude & """>" & vbCrLf
+        MarkupString = "<" & WaypointTag & " lat=""" & latitude.ToString(CultureInfo.InvariantCulture) & """ " & _
+        "lon=""" & longitude.ToString(CultureInfo.InvariantCulture) & """>" & vbCrLf
 
-        MarkupString = MarkupString & "<ele>" & location.Altitude & "</ele>" & vbCrLf
+        MarkupString = MarkupString & "<ele>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</ele>" & vbCrLf
         MarkupString = MarkupString & "<time>" & GetMarkupTimeStamp(location, True) & "</time>" & vbCrLf
 
-        MarkupString = MarkupString & "<magvar>" & Format(location.Course, "0.0") & "</magvar>" & vbCrLf
-        MarkupString = MarkupString & "<geoidheight>" & location.Altitude & "</geoidheight>" & vbCrLf
+        MarkupString = MarkupString & "<magvar>" & location.Course.ToString("0.0", CultureInfo.InvariantCulture) & "</magvar>" & vbCrLf
+        MarkupString = MarkupString & "<geoidheight>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</geoidheight>" & vbCrLf
         MarkupString = MarkupString & "<name><![CDATA[Rec #" & location.RecordNumber & "]]></name>" & vbCrLf
         If location.Duration > 1 Then
             MarkupString = MarkupString & _
@@ -230,14 +231,14 @@ Public Class ExportGPX
         ' Route and track points repeat once per extra minute of the stay, the same way as
         ' waypoints.
         For index = 1 To location.DurationOriginal - 1
-            MarkupString = "<" & WaypointTag & " lat=""" & latitude & """ " & _
-                "lon=""" & longitude & """>" & vbCrLf
+            MarkupString = "<" & WaypointTag & " lat=""" & latitude.ToString(CultureInfo.InvariantCulture) & """ " & _
+                "lon=""" & longitude.ToString(CultureInfo.InvariantCulture) & """>" & vbCrLf
 
-            MarkupString = MarkupString & "<ele>" & location.Altitude & "</ele>" & vbCrLf
+            MarkupString = MarkupString & "<ele>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</ele>" & vbCrLf
             MarkupString = MarkupString & "<time>" & GetMarkupTimeStamp(location.DateTimeEstimate.AddMinutes(index), location.UTCOffset) & "</time>" & vbCrLf
 
-            MarkupString = MarkupString & "<magvar>" & Format(location.Course, "0.0") & "</magvar>" & vbCrLf
-            MarkupString = MarkupString & "<geoidheight>" & location.Altitude & "</geoidheight>" & vbCrLf
+            MarkupString = MarkupString & "<magvar>" & location.Course.ToString("0.0", CultureInfo.InvariantCulture) & "</magvar>" & vbCrLf
+            MarkupString = MarkupString & "<geoidheight>" & location.Altitude.ToString(CultureInfo.InvariantCulture) & "</geoidheight>" & vbCrLf
             MarkupString = MarkupString & "<name><![CDATA[Rec #" & location.RecordNumber & "]]></name>" & vbCrLf
             If location.Duration > 1 Then
                 MarkupString = MarkupString & "<desc><![CDATA[0 " & _
