@@ -19,7 +19,7 @@ Public Class ExportKMZNetworkLink
         sText &= "<refreshVisibility>1</refreshVisibility>" & vbNewLine
         sText &= "<flyToView>1</flyToView>" & vbNewLine
         sText &= "<Url>" & vbNewLine
-        sText &= "<href>" & sLinkedFileName & "</href>" & vbNewLine
+        sText &= "<href>" & System.Security.SecurityElement.Escape(sLinkedFileName) & "</href>" & vbNewLine
         sText &= "<refreshMode>onInterval</refreshMode>" & vbNewLine
         ' The viewer refetches the href every 2 seconds while the link is open, so a recording in
         ' progress shows up without exporting again.
