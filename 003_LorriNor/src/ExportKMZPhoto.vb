@@ -144,7 +144,7 @@ Public Class ExportKMZPhoto
 
         sText &= "<Folder>" & vbNewLine
         If name <> "" Then
-            sText &= "<name>" & name & "</name>" & vbNewLine
+            sText &= "<name>" & System.Security.SecurityElement.Escape(name) & "</name>" & vbNewLine
         End If
         sFolderDesc = GetTracksDescription(tracks)
         If sFolderDesc <> "" Then
