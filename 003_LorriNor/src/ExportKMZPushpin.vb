@@ -403,15 +403,15 @@ Public Class ExportKMZPushpin
         'Write the XY coordinates to the placemark
         If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
             placemark &= "<LookAt>" & vbCrLf
-            placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
-            placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf
+            placemark &= "<longitude>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>" & vbCrLf
+            placemark &= "<latitude>" & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>" & vbCrLf
             If FormPreferences.ClampAltitudes Then
                 placemark &= "<range>3048</range>" & vbCrLf
             Else
                 ' Without clamping, the view range is the altitude rounded to one decimal plus
                 ' 100, so 250.37 gives 350.4. Clamped points use a fixed 3048 whatever their
                 ' altitude.
-                placemark &= "<range>" & Math.Round(location.Altitude, 1) + 100 & "</range>" & vbCrLf
+                placemark &= "<range>" & (Math.Round(location.Altitude, 1) + 100).ToString(Globalization.CultureInfo.InvariantCulture) & "</range>" & vbCrLf
             End If
             placemark &= "<tilt>0</tilt>" & vbCrLf
             placemark &= "<heading>0</heading>" & vbCrLf
@@ -424,7 +424,7 @@ Public Class ExportKMZPushpin
             End If
             ' KML expects longitude before latitude. The altitude is written even when clamped,
             ' where clampToGround ignores it.
-            placemark &= "<coordinates>" & location.Longitude & "," & location.Latitude & ", " & Math.Round(location.Altitude, 1)
+            placemark &= "<coordinates>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "," & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & Math.Round(location.Altitude, 1).ToString(Globalization.CultureInfo.InvariantCulture)
             placemark &= "</coordinates>" & vbCrLf
             placemark &= "</Point>" & vbCrLf
         End If
@@ -569,14 +569,14 @@ Public Class ExportKMZPushpin
             'Write the XY coordinates to the placemark
             If location.PowerChange = Trackstick_IO.TrackstickLocation.PowerState.None Then
                 placemark &= "<LookAt>" & vbCrLf
-                placemark &= "<longitude>" & location.Longitude & "</longitude>" & vbCrLf
-                placemark &= "<latitude>" & location.Latitude & "</latitude>" & vbCrLf
+                placemark &= "<longitude>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>" & vbCrLf
+                placemark &= "<latitude>" & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>" & vbCrLf
                 If FormPreferences.ClampAltitudes Then
                     placemark &= "<range>1524</range>" & vbCrLf
                 Else
                     ' This uses the same unclamped formula as WritePlacemark (250.37 gives 350.4),
                     ' but the clamped range here is 1524 rather than 3048.
-                    placemark &= "<range>" & Math.Round(location.Altitude, 1) + 100 & "</range>" & vbCrLf
+                    placemark &= "<range>" & (Math.Round(location.Altitude, 1) + 100).ToString(Globalization.CultureInfo.InvariantCulture) & "</range>" & vbCrLf
                 End If
                 placemark &= "<tilt>0</tilt>" & vbCrLf
                 ' When the photo course is shown, the view turns to the direction of travel.
@@ -584,7 +584,7 @@ Public Class ExportKMZPushpin
                 If bPhotoCourseVisible AndAlso location.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE Then
                     ' Values up to 180 pass through as the heading and larger ones wrap to
                     ' negative. A course of 270 becomes -90, and 180 stays 180.
-                    placemark &= "<heading>" & IIf(location.Course <= 180, location.Course, location.Course - 360) & "</heading>" & vbCrLf
+                    placemark &= "<heading>" & CDbl(IIf(location.Course <= 180, location.Course, location.Course - 360)).ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>" & vbCrLf
                 Else
                     placemark &= "<heading>0</heading>" & vbCrLf
                 End If
@@ -595,7 +595,7 @@ Public Class ExportKMZPushpin
                 End If
                 ' Photo pins always carry altitude 0. With no altitudeMode element KML falls back
                 ' to clampToGround, so the clamped case needs no explicit mode.
-                placemark &= "<coordinates>" & location.Longitude & "," & location.Latitude & ", 0"
+                placemark &= "<coordinates>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "," & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & ", 0"
                 placemark &= "</coordinates>" & vbCrLf
                 placemark &= "</Point>" & vbCrLf
             End If
