@@ -48,6 +48,7 @@ Public Class FormGeotag
     ''' </summary>
     Private iFlickrResizePixels As Integer
     Private FlickrLock As New Object
+    Private FlickrCacheLock As New Object
 
     Public Property AllPhotosBytes() As Long
         Get
@@ -223,7 +224,7 @@ Public Class FormGeotag
             ' DoEvents loop before returning.
             Me.Refresh()
 
-            If Not FlickrUser_UploadStatus.Contains(cboFlickrUsr.Text) Then
+            If Not CacheContains(FlickrUser_UploadStatus, cboFlickrUsr.Text) Then
                 LoadFlickrUserDefaults(cboFlickrUsr.Text)
             End If
         End If
@@ -243,11 +244,13 @@ Public Class FormGeotag
             ' An account that is already listed is not added twice. It is just selected again
             ' below.
             If Not FlickrUser_UserIDTokens.Contains(frmAuth.FlickrUserAuth.User.Username) Then
-                FlickrUser_UserIDTokens.Add(frmAuth.FlickrUserAuth.User.Username & vbTab & frmAuth.FlickrUserAuth.User.UserId & _
-                    vbTab & frmAuth.FlickrUserAuth.Token, frmAuth.FlickrUserAuth.User.Username)
+                SyncLock FlickrCacheLock
+                    FlickrUser_UserIDTokens.Add(frmAuth.FlickrUserAuth.User.Username & vbTab & frmAuth.FlickrUserAuth.User.UserId & _
+                        vbTab & frmAuth.FlickrUserAuth.Token, frmAuth.FlickrUserAuth.User.Username)
 
-                'Load user account status (# of photosets, bandwidth info)
-                FlickrUser_UploadStatus.Add(frmAuth.FlickrUserUploadStatus, frmAuth.FlickrUserAuth.User.Username)
+                    'Load user account status (# of photosets, bandwidth info)
+                    FlickrUser_UploadStatus.Add(frmAuth.FlickrUserUploadStatus, frmAuth.FlickrUserAuth.User.Username)
+                End SyncLock
 
                 cboFlickrUsr.Items.Add(frmAuth.FlickrUserAuth.User.Username)
             End If
@@ -280,10 +283,12 @@ Public Class FormGeotag
         Dim FlickrUsers As Collection = FormPreferences.FlickrUsers
         ' All cached account data is dropped, so every user's defaults are fetched again after a
         ' reload.
-        FlickrUser_UserIDTokens.Clear()
-        FlickrUser_UploadStatus.Clear()
-        FlickrUser_PrefsSafetyLevel.Clear()
-        FlickrUser_PrefsHidden.Clear()
+        SyncLock FlickrCacheLock
+            FlickrUser_UserIDTokens.Clear()
+            FlickrUser_UploadStatus.Clear()
+            FlickrUser_PrefsSafetyLevel.Clear()
+            FlickrUser_PrefsHidden.Clear()
+        End SyncLock
 
         cboComboBox.Items.Clear()
         cboComboBox.Items.Add("Select a flickr user...")
@@ -295,7 +300,9 @@ Public Class FormGeotag
             Token = FlickrUsers(i).split(vbTab)(2)
 
             cboComboBox.Items.Add(FlickrUser)
-            FlickrUser_UserIDTokens.Add(FlickrUsers(i), FlickrUser)
+            SyncLock FlickrCacheLock
+                FlickrUser_UserIDTokens.Add(FlickrUsers(i), FlickrUser)
+            End SyncLock
 
         Next
 
@@ -326,22 +333,36 @@ Public Class FormGeotag
         End If
 
         cboFlickrUsr.Items.Remove(User)
-        FlickrUser_UserIDTokens.Remove(User)
+        SyncLock FlickrCacheLock
+            FlickrUser_UserIDTokens.Remove(User)
 
-        If FlickrUser_UploadStatus.Contains(User) Then
-            FlickrUser_UploadStatus.Remove(User)
-        End If
-        If FlickrUser_PrefsSafetyLevel.Contains(User) Then
-            FlickrUser_PrefsSafetyLevel.Remove(User)
-        End If
-        If FlickrUser_PrefsHidden.Contains(User) Then
-            FlickrUser_PrefsHidden.Remove(User)
-        End If
+            If FlickrUser_UploadStatus.Contains(User) Then
+                FlickrUser_UploadStatus.Remove(User)
+            End If
+            If FlickrUser_PrefsSafetyLevel.Contains(User) Then
+                FlickrUser_PrefsSafetyLevel.Remove(User)
+            End If
+            If FlickrUser_PrefsHidden.Contains(User) Then
+                FlickrUser_PrefsHidden.Remove(User)
+            End If
+        End SyncLock
 
         ' Falling back to the placeholder disables the Flickr option panels through
         ' cboFlickrUsr_SelectedIndexChanged.
         cboFlickrUsr.SelectedItem = cboFlickrUsr.Items(0)
 
+    End Sub
+
+    Private Function CacheContains(ByVal cache As Collection, ByVal key As String) As Boolean
+        SyncLock FlickrCacheLock
+            Return cache.Contains(key)
+        End SyncLock
+    End Function
+
+    Private Sub CacheAdd(ByVal cache As Collection, ByVal item As Object, ByVal key As String)
+        SyncLock FlickrCacheLock
+            If Not cache.Contains(key) Then cache.Add(item, key)
+        End SyncLock
     End Sub
 
     Private Delegate Function DelegateSharedMessageBox(ByVal owner As System.Windows.Forms.IWin32Window, ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon) As DialogResult
@@ -485,6 +506,7 @@ Public Class FormGeotag
         Finally
             If frmCreate IsNot Nothing Then
                 frmCreate.Close()
+                frmCreate.Dispose()
             End If
         End Try
 
@@ -576,7 +598,9 @@ Public Class FormGeotag
         Dim FlickrToken As String
         Try
             sFlickrUser = e.Argument
-            FlickrToken = CStr(FlickrUser_UserIDTokens(sFlickrUser)).Split(vbTab)(2)
+            SyncLock FlickrCacheLock
+                FlickrToken = CStr(FlickrUser_UserIDTokens(sFlickrUser)).Split(vbTab)(2)
+            End SyncLock
 
             f = New FlickrNet.Flickr("YOUR_FLICKR_API_KEY", "YOUR_FLICKR_SHARED_SECRET", FlickrToken)
 
@@ -686,37 +710,33 @@ Public Class FormGeotag
 
         Try
             sFlickrUser = e.Argument
-            FlickrToken = CStr(FlickrUser_UserIDTokens(sFlickrUser)).Split(vbTab)(2)
+            SyncLock FlickrCacheLock
+                FlickrToken = CStr(FlickrUser_UserIDTokens(sFlickrUser)).Split(vbTab)(2)
+            End SyncLock
             ' Saved in a field so the completion handler knows which user these results belong to,
             ' even if the combo box has changed.
             FlickrUser = sFlickrUser
 
             'Load the account defaults that are not cached yet
-            If Not FlickrUser_UploadStatus.Contains(sFlickrUser) Then
+            If Not CacheContains(FlickrUser_UploadStatus, sFlickrUser) Then
                 If f Is Nothing Then
                     f = New FlickrNet.Flickr("YOUR_FLICKR_API_KEY", "YOUR_FLICKR_SHARED_SECRET", FlickrToken)
                 End If
-                If Not FlickrUser_UploadStatus.Contains(sFlickrUser) Then
-                    FlickrUser_UploadStatus.Add(f.PeopleGetUploadStatus, sFlickrUser)
-                End If
+                CacheAdd(FlickrUser_UploadStatus, f.PeopleGetUploadStatus, sFlickrUser)
             End If
 
-            If Not FlickrUser_PrefsSafetyLevel.Contains(sFlickrUser) Then
+            If Not CacheContains(FlickrUser_PrefsSafetyLevel, sFlickrUser) Then
                 If f Is Nothing Then
                     f = New FlickrNet.Flickr("YOUR_FLICKR_API_KEY", "YOUR_FLICKR_SHARED_SECRET", FlickrToken)
                 End If
-                If Not FlickrUser_PrefsSafetyLevel.Contains(sFlickrUser) Then
-                    FlickrUser_PrefsSafetyLevel.Add(f.PrefsGetSafetyLevel(), sFlickrUser)
-                End If
+                CacheAdd(FlickrUser_PrefsSafetyLevel, f.PrefsGetSafetyLevel(), sFlickrUser)
             End If
 
-            If Not FlickrUser_PrefsHidden.Contains(sFlickrUser) Then
+            If Not CacheContains(FlickrUser_PrefsHidden, sFlickrUser) Then
                 If f Is Nothing Then
                     f = New FlickrNet.Flickr("YOUR_FLICKR_API_KEY", "YOUR_FLICKR_SHARED_SECRET", FlickrToken)
                 End If
-                If Not FlickrUser_PrefsHidden.Contains(sFlickrUser) Then
-                    FlickrUser_PrefsHidden.Add(f.PrefsGetHidden(), sFlickrUser)
-                End If
+                CacheAdd(FlickrUser_PrefsHidden, f.PrefsGetHidden(), sFlickrUser)
             End If
 
         Catch ex As Exception
@@ -792,6 +812,7 @@ Public Class FormGeotag
                 If bytesNeeded > bytesRemaining Then
                     MsgBox(message, MsgBoxStyle.Exclamation)
                     cboFlickrUsr.SelectedItem = cboFlickrUsr.Items(0)
+                    OK_Button.Enabled = True
                     Exit Sub
                 End If
             End If
@@ -850,7 +871,7 @@ Public Class FormGeotag
             lblAccountStatus.Text = ""
         End If
 
-        ' OK is re-enabled after errors too, but not after the quota refusal above, which exits
+        ' OK is re-enabled after errors too. The quota refusal above enables it before exiting
         ' early.
         OK_Button.Enabled = True
     End Sub
