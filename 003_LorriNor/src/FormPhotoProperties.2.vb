@@ -15,7 +15,8 @@ Partial Public Class FormPhotoProperties
         folderBrowserDialog1 = New FolderBrowserDialog
         folderBrowserDialog1.RootFolder = Environment.SpecialFolder.Desktop
         Dim PhotosDirectory As String = Environment.GetFolderPath(Environment.SpecialFolder.MyPictures)
-        Dim TracksDirectory As String = Environment.GetFolderPath(Environment.SpecialFolder.MyComputer)
+        ' My Computer has no file system path, so its shell class identifier is used instead.
+        Dim TracksDirectory As String = "::{20D04FE0-3AEA-1069-A2D8-08002B30309D}"
         folderBrowserDialog1.Description = "Select a directory containing photos you wish to add for adjustment."
         folderBrowserDialog1.SelectedPath = PhotosDirectory
 
