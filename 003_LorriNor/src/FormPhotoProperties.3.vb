@@ -335,7 +335,7 @@ Partial Public Class FormPhotoProperties
                 ' Any failure unloads the log so no half-loaded track is left for matching.
                 RemoveGPSLogFile()
             Else
-                If Me.LocationsTable.Rows.Count <> -1 Then
+                If Me.LocationsTable.Rows.Count > 0 Then
                     'Set up to include Match tab control
                     If tabPhotoProperties.TabPages.Count = 1 Then
                         tabPhotoProperties.TabPages.Add(tpgTracks)
