@@ -444,7 +444,7 @@ Partial Public Class FormPhotoProperties
 
     Private Sub InitializePhotoMatch(ByVal Photos() As FileInfo)
         Try
-            statusForm = New FormStatus(Me, "Matching photos...", LoadPhotos)
+            statusForm = New FormStatus(Me, "Matching photos...", MatchPhotos)
             statusForm.sprgProgress.Value = 0
             statusForm.sprgProgress.Maximum = 1
             statusForm.BringToFront()
@@ -503,8 +503,9 @@ Partial Public Class FormPhotoProperties
         'Show the geotagging form and determine whether to proceed with geotagging
         frmGeotag.ShowDialog(Me)
 
-        ' All dialog values are read after the dialog closes. The result is checked only
-        ' afterwards.
+        ' All dialog values are read after the dialog closes, and only when the result is
+        ' OK.
+        If frmGeotag.Result <> DialogResult.OK Then Exit Sub
         Dim OutputDirectory As New DirectoryInfo(frmGeotag.txtOutputDirectory.Text)
 
         'Geotagging parameters
