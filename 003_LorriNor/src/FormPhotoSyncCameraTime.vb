@@ -52,15 +52,19 @@ Public Class FormPhotoSyncCameraTime
             If Not e.Error Is Nothing Then
 
                 ' An error occurs when the device is disconnected, for example because of AC power
-                lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
-                                                     Drawing.FontStyle.Italic)
+                If lblTrackstickTime.Font.Style <> Drawing.FontStyle.Italic Then
+                    lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
+                                                              Drawing.FontStyle.Italic)
+                End If
                 lblTrackstickTime.Text = "No device connected"
                 strCurrDateTimeType = ""
 
             ElseIf CBool(e.Result) Then
 
-                lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
-                                                          Drawing.FontStyle.Regular)
+                If lblTrackstickTime.Font.Style <> Drawing.FontStyle.Regular Then
+                    lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
+                                                              Drawing.FontStyle.Regular)
+                End If
 
                 ' See if a time is returned, or just a date
                 If (dSystemDateTimeDiff = Double.MinValue) Then
@@ -82,8 +86,10 @@ Public Class FormPhotoSyncCameraTime
                 End If
             Else
                 ' e.Result is False, so Trackstick is not attached
-                lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
-                                                          Drawing.FontStyle.Italic)
+                If lblTrackstickTime.Font.Style <> Drawing.FontStyle.Italic Then
+                    lblTrackstickTime.Font = New Drawing.Font(lblTrackstickTime.Font, _
+                                                              Drawing.FontStyle.Italic)
+                End If
                 lblTrackstickTime.Text = "No device connected"
                 strCurrDateTimeType = ""
             End If
