@@ -172,9 +172,21 @@ Partial Public Class PictureFilmstrip
             ' Blocks until a running thumbnail loop releases the event, so controls are not
             ' cleared mid-loop. Finally always releases it.
             LoadThumbnails.WaitOne()
+            Dim oldControls(Me.FilmstripPanel.Controls.Count - 1) As Control
+            Me.FilmstripPanel.Controls.CopyTo(oldControls, 0)
             Me.FilmstripPanel.Controls.Clear()
+            For Each oldControl As Control In oldControls
+                For Each child As Control In oldControl.Controls
+                    If TypeOf child Is PictureBox AndAlso CType(child, PictureBox).Image IsNot Nothing Then
+                        CType(child, PictureBox).Image.Dispose()
+                    End If
+                Next
+                oldControl.Dispose()
+            Next
             pictureBoxNumber = 0
             pictureBoxOffset = Me.FilmstripPanel.Padding.Right
+            iSelectedIndex = -1
+            sSelectedImageLocation = String.Empty
         Catch ex As Exception
 
         Finally
@@ -253,6 +265,8 @@ Partial Public Class PictureFilmstrip
 
         If LoadThumbNail Then
             newthreadInstance = New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf LoadPictureBox))
+            thrdCollection.Add(newthreadInstance)
+            newthreadInstance.IsBackground = True
             ' The picture box itself is passed as the thread parameter.
             newthreadInstance.Start(NewFilmStripPictureBox)
         End If
