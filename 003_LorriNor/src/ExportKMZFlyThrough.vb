@@ -276,20 +276,20 @@ Public Class ExportKMZFlyThrough
         ' Add the LookAt and Point only if there is a valid latitude and longitude position
         If (location.PowerChange = TrackstickLocation.PowerState.None) Then
             strDescription &= "<LookAt>" & vbNewLine
-            strDescription &= "<longitude>" & location.Longitude & "</longitude>" & vbNewLine
-            strDescription &= "<latitude>" & location.Latitude & "</latitude>" & vbNewLine
+            strDescription &= "<longitude>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>" & vbNewLine
+            strDescription &= "<latitude>" & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>" & vbNewLine
             If (FormPreferences.ClampAltitudes = True) Then
                 ' Altitude mode is clampToGround
                 strDescription &= "<range>" & "3048" & "</range>" & vbNewLine
             Else
                 ' Altitude mode is absolute
-                strDescription &= "<range>" & CStr(Math.Round(location.Altitude, 1) + 100.0#) & "</range>" & vbNewLine
+                strDescription &= "<range>" & (Math.Round(location.Altitude, 1) + 100.0#).ToString(Globalization.CultureInfo.InvariantCulture) & "</range>" & vbNewLine
             End If
             strDescription &= "<tilt>" & "45" & "</tilt>" & vbNewLine
 
             ' Courses above 180 are shifted down by 360, so the same bearing is written
             ' between -180 and 180. For example, 270 becomes -90 and 90 stays 90.
-            strDescription &= "<heading>" & IIf(location.Course <= 180.0#, location.Course, location.Course - 360.0#) & "</heading>" & vbNewLine
+            strDescription &= "<heading>" & CDbl(IIf(location.Course <= 180.0#, location.Course, location.Course - 360.0#)).ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>" & vbNewLine
 
             strDescription &= "</LookAt>" & vbNewLine
 
@@ -304,7 +304,7 @@ Public Class ExportKMZFlyThrough
             strDescription &= "<coordinates>"
             ' KML coordinates are ordered longitude, latitude, altitude. Altitude is rounded
             ' to one decimal.
-            strDescription &= location.Longitude & "," & location.Latitude & ", " & Math.Round(location.Altitude, 1)
+            strDescription &= location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "," & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & Math.Round(location.Altitude, 1).ToString(Globalization.CultureInfo.InvariantCulture)
             strDescription &= "</coordinates>" & vbNewLine
             strDescription &= "</Point>" & vbNewLine
         End If
@@ -461,21 +461,21 @@ Public Class ExportKMZFlyThrough
             ' Add the LookAt and Point only if there is a valid latitude and longitude position
             If (location.PowerChange = TrackstickLocation.PowerState.None) Then
                 strDescription &= "<LookAt>" & vbNewLine
-                strDescription &= "<longitude>" & location.Longitude & "</longitude>" & vbNewLine
-                strDescription &= "<latitude>" & location.Latitude & "</latitude>" & vbNewLine
+                strDescription &= "<longitude>" & location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>" & vbNewLine
+                strDescription &= "<latitude>" & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>" & vbNewLine
 
                 If (FormPreferences.ClampAltitudes = True) Then
                     ' Altitude mode is clampToGround
                     strDescription &= "<range>" & "1524" & "</range>" & vbNewLine
                 Else
                     ' Altitude mode is absolute
-                    strDescription &= "<range>" & CStr(Math.Round(location.Altitude, 1) + 100.0#) & "</range>" & vbNewLine
+                    strDescription &= "<range>" & (Math.Round(location.Altitude, 1) + 100.0#).ToString(Globalization.CultureInfo.InvariantCulture) & "</range>" & vbNewLine
                 End If
                 strDescription &= "<tilt>" & "45" & "</tilt>" & vbNewLine
 
                 ' The camera faces heading 0 when the course is hidden or invalid.
                 If (bPhotoCourseVisible = True AndAlso location.Course <> TrackstickLocation.INVALID_COURSE) Then
-                    strDescription &= "<heading>" & IIf(location.Course <= 180.0#, location.Course, location.Course - 360.0#) & "</heading>" & vbNewLine
+                    strDescription &= "<heading>" & CDbl(IIf(location.Course <= 180.0#, location.Course, location.Course - 360.0#)).ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>" & vbNewLine
                 Else
                     strDescription &= "<heading>" & "0" & "</heading>" & vbNewLine
                 End If
@@ -492,7 +492,7 @@ Public Class ExportKMZFlyThrough
                 strDescription &= "<coordinates>"
                 ' The photo point is always written at altitude 0, whatever location.Altitude
                 ' holds.
-                strDescription &= location.Longitude & "," & location.Latitude & ", 0"
+                strDescription &= location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "," & location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & ", 0"
                 strDescription &= "</coordinates>" & vbNewLine
                 strDescription &= "</Point>" & vbNewLine
             End If
@@ -1457,7 +1457,7 @@ Public Class ExportKMZFlyThrough
             '-------------------------------------------------------------------------------
             ' Write the Location
             '-------------------------------------------------------------------------------
-            strFolder = locationCurrent.Longitude & "," & locationCurrent.Latitude & ", " & Math.Round(locationCurrent.Altitude, 1)
+            strFolder = locationCurrent.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "," & locationCurrent.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & ", " & Math.Round(locationCurrent.Altitude, 1).ToString(Globalization.CultureInfo.InvariantCulture)
             If (locationCurrent.IsPowerOn = False) Then
                 FileStreamWriter.WriteLine(strFolder)
             End If

@@ -51,8 +51,8 @@ Public Class ExportKMZRealTimeTrack
             loc = locations.Last
             If bFlyToLastRecorded Then
                 sXML = sXML & "<LookAt>" & vbCrLf
-                sXML = sXML & "<longitude>" & loc.Longitude & "</longitude>" & vbCrLf
-                sXML = sXML & "<latitude>" & loc.Latitude & "</latitude>" & vbCrLf
+                sXML = sXML & "<longitude>" & loc.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</longitude>" & vbCrLf
+                sXML = sXML & "<latitude>" & loc.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "</latitude>" & vbCrLf
                 If FormPreferences.ClampAltitudes Or loc.Altitude = Trackstick_IO.TrackstickLocation.INVALID_ALTITUDE Then
                     ' With clamped or no altitudes the range is fixed at 1200, not derived
                     ' from altitude.
@@ -60,11 +60,11 @@ Public Class ExportKMZRealTimeTrack
                 Else
                     ' Range is the altitude rounded to one decimal plus 100; e.g. altitude 352.37
                     ' gives 452.4.
-                    sXML = sXML & "<range>" & Math.Round(loc.Altitude, 1) + 100 & "</range>" & vbCrLf
+                    sXML = sXML & "<range>" & (Math.Round(loc.Altitude, 1) + 100).ToString(Globalization.CultureInfo.InvariantCulture) & "</range>" & vbCrLf
                 End If
                 sXML = sXML & "<tilt>0</tilt>" & vbCrLf
                 If loc.Course <> Trackstick_IO.TrackstickLocation.INVALID_COURSE Then
-                    sXML = sXML & "<heading>" & loc.Course & "</heading>" & vbCrLf
+                    sXML = sXML & "<heading>" & loc.Course.ToString(Globalization.CultureInfo.InvariantCulture) & "</heading>" & vbCrLf
                 End If
                 sXML = sXML & "</LookAt>" & vbCrLf
                 outputStreamWriter.WriteLine(sXML)
