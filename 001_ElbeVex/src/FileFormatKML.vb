@@ -370,33 +370,33 @@ Public MustInherit Class FileFormatKML
         Dim styles As String = ""
         For i As Integer = 0 To PhotoPaths.Count - 1
             photoInfo = New FileInfo(PhotoPaths(i))
-            styles &= "<Style id=""thm_normal_" & photoInfo.Name & """>" & vbCrLf
+            styles &= "<Style id=""thm_normal_" & System.Security.SecurityElement.Escape(photoInfo.Name) & """>" & vbCrLf
             styles &= "<IconStyle>" & vbCrLf
             styles &= "<Icon>" & vbCrLf
-            styles &= "<href>thumbs/thm_" & photoInfo.Name & "</href>" & vbCrLf
+            styles &= "<href>thumbs/thm_" & System.Security.SecurityElement.Escape(photoInfo.Name) & "</href>" & vbCrLf
             styles &= "</Icon>" & vbCrLf
             styles &= "</IconStyle>" & vbCrLf
             styles &= "<LabelStyle>" & vbCrLf
             styles &= "<scale>0</scale>" & vbCrLf
             styles &= "</LabelStyle>" & vbCrLf
             styles &= "</Style>" & vbCrLf & vbCrLf
-            styles &= "<Style id=""thm_highlight_" & photoInfo.Name & """>" & vbCrLf
+            styles &= "<Style id=""thm_highlight_" & System.Security.SecurityElement.Escape(photoInfo.Name) & """>" & vbCrLf
             styles &= "<IconStyle>" & vbCrLf
             ' A scale of 2 doubles the thumbnail icon while it is highlighted.
             styles &= "<scale>2</scale>"
             styles &= "<Icon>" & vbCrLf
-            styles &= "<href>thumbs/thm_" & photoInfo.Name & "</href>" & vbCrLf
+            styles &= "<href>thumbs/thm_" & System.Security.SecurityElement.Escape(photoInfo.Name) & "</href>" & vbCrLf
             styles &= "</Icon>" & vbCrLf
             styles &= "</IconStyle>" & vbCrLf
             styles &= "</Style>" & vbCrLf & vbCrLf
-            styles &= "<StyleMap id=""thm_StyleMap_" & photoInfo.Name & """>" & vbCrLf
+            styles &= "<StyleMap id=""thm_StyleMap_" & System.Security.SecurityElement.Escape(photoInfo.Name) & """>" & vbCrLf
             styles &= "<Pair>" & vbCrLf
             styles &= "<key>normal</key>" & vbCrLf
-            styles &= "<styleUrl>#thm_normal_" & photoInfo.Name & "</styleUrl>"
+            styles &= "<styleUrl>#thm_normal_" & System.Security.SecurityElement.Escape(photoInfo.Name) & "</styleUrl>"
             styles &= "</Pair>" & vbCrLf
             styles &= "<Pair>" & vbCrLf
             styles &= "<key>highlight</key>" & vbCrLf
-            styles &= "<styleUrl>#thm_highlight_" & photoInfo.Name & "</styleUrl>"
+            styles &= "<styleUrl>#thm_highlight_" & System.Security.SecurityElement.Escape(photoInfo.Name) & "</styleUrl>"
             styles &= "</Pair>" & vbCrLf
             styles &= "</StyleMap>" & vbCrLf
         Next

@@ -447,13 +447,13 @@ Public Class ExportKMZFlyThrough
             If (fiPhoto Is Nothing) Then
                 strDescription &= "<name>" & location.ToString & "</name>" & vbNewLine
             Else
-                strDescription &= "<name>" & fiPhoto.Name & "</name>" & vbNewLine
+                strDescription &= "<name>" & System.Security.SecurityElement.Escape(fiPhoto.Name) & "</name>" & vbNewLine
             End If
 
             If (Me.UseThumbnailAsPhotoIcon = True) Then
                 ' The style reference is built from the photo file name, so it must match the
                 ' StyleMap id written for that photo's thumbnail.
-                strDescription &= "<styleUrl>#thm_StyleMap_" & fiPhoto.Name & "</styleUrl>" & vbNewLine
+                strDescription &= "<styleUrl>#thm_StyleMap_" & System.Security.SecurityElement.Escape(fiPhoto.Name) & "</styleUrl>" & vbNewLine
             Else
                 strDescription &= GetIconStyleID(IconPhoto) & vbNewLine
             End If

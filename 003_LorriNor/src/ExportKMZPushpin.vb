@@ -554,14 +554,14 @@ Public Class ExportKMZPushpin
             If PhotoFile Is Nothing Then
                 placemark &= "<name>" & location.ToString & "</name>" & vbCrLf
             Else
-                placemark &= "<name>" & PhotoFile.Name & "</name>" & vbCrLf
+                placemark &= "<name>" & System.Security.SecurityElement.Escape(PhotoFile.Name) & "</name>" & vbCrLf
             End If
 
             If UseThumbnailAsPhotoIcon AndAlso PhotoFile IsNot Nothing Then
                 ' The style id is built from the file name alone, so it has to match the thumbnail
                 ' style map written for that photo. Two photos with the same file name share one
                 ' style and one thumbnail path.
-                placemark &= "<styleUrl>" & "#thm_" & "StyleMap_" & PhotoFile.Name & "</styleUrl>" & vbCrLf
+                placemark &= "<styleUrl>" & "#thm_" & "StyleMap_" & System.Security.SecurityElement.Escape(PhotoFile.Name) & "</styleUrl>" & vbCrLf
             Else
                 placemark &= GetIconStyleID(IconPhoto) & vbCrLf
             End If
