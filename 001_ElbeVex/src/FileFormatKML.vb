@@ -288,6 +288,7 @@ Public MustInherit Class FileFormatKML
             If outputStreamWriter IsNot Nothing Then
                 outputStreamWriter.Flush()
                 outputStreamWriter.Close()
+                outputStreamWriter = Nothing
             End If
             ' Closing the zip stream writes the archive's central directory. Until this point the
             ' file on disk is not a readable archive.
