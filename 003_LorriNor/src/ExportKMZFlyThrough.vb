@@ -713,7 +713,7 @@ Public Class ExportKMZFlyThrough
             strBegin = Format(dateBegin, locationsTracks.Item(0).PowerOn.DateTimeFormat.Replace(":mm", ":mm:ss"))
             strEnd = Format(dateEnd, locationsTracks.Last.DateTimeFormat.Replace(":mm", ":mm:ss"))
         Else
-            dateBegin = locationsTracks.Item(0).PowerOn.GetDateTime
+            dateBegin = locationsTracks.Item(0).PowerOn.DateTime
             dateEnd = locationsTracks.Last.DateTime.AddMinutes(locationsTracks.Last.Duration)
 
             strBegin = Format(dateBegin, locationsTracks.Item(0).PowerOn.DateTimeFormat)
@@ -798,7 +798,7 @@ Public Class ExportKMZFlyThrough
             strBegin = Format(dateBegin, track.PowerOn.DateTimeFormat.Replace(":mm", ":mm:ss"))
             strEnd = Format(dateEnd, track.Last.DateTimeFormat.Replace(":mm", ":mm:ss"))
         Else
-            dateBegin = track.PowerOn.GetDateTime
+            dateBegin = track.PowerOn.DateTime
             dateEnd = track.Last.DateTime.AddMinutes(track.Last.Duration)
 
             strBegin = Format(dateBegin, track.PowerOn.DateTimeFormat)
@@ -880,7 +880,7 @@ Public Class ExportKMZFlyThrough
             strBegin = Format(dateBegin, route.PowerOn.DateTimeFormat.Replace(":mm", ":mm:ss"))
             strEnd = Format(dateEnd, route.Last.DateTimeFormat.Replace(":mm", ":mm:ss"))
         Else
-            dateBegin = route.PowerOn.GetDateTime
+            dateBegin = route.PowerOn.DateTime
             dateEnd = route.Last.DateTime.AddMinutes(route.Last.Duration)
 
             strBegin = Format(dateBegin, route.PowerOn.DateTimeFormat)

@@ -272,7 +272,7 @@ Public Class ExportKMZPhoto
             sBeginTime = Format(dBeginTime, track.PowerOn.DateTimeFormat.Replace(":mm", ":mm:ss"))
             sEndTime = Format(dEndTime, track.Last.DateTimeFormat.Replace(":mm", ":mm:ss"))
         Else
-            dBeginTime = track.PowerOn.GetDateTime
+            dBeginTime = track.PowerOn.DateTime
             dEndTime = track.Last.DateTime.AddMinutes(track.Last.Duration)
 
             sBeginTime = Format(dBeginTime, track.PowerOn.DateTimeFormat)
