@@ -1316,11 +1316,11 @@ Partial Public Class TrackstickLocation
 	Public Function GetMapLinkURL() As String
 		Select Case Me.mlMapLink
 			Case InternetMapLink.GoogleMaps
-				Return "http://maps.google.com/maps?q=" & Me.Latitude & "+" & Me.Longitude & "&h=en&t=h"
+				Return "http://maps.google.com/maps?q=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "+" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&h=en&t=h"
 			Case InternetMapLink.MapQuest
-				Return "http://www.mapquest.com/maps/map.adp?searchtype=address&formtype=address&latlongtype=decimal&latitude=" & Me.Latitude & "&longitude=" & Me.Longitude & "&zoom=9"
+				Return "http://www.mapquest.com/maps/map.adp?searchtype=address&formtype=address&latlongtype=decimal&latitude=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&longitude=" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&zoom=9"
 			Case InternetMapLink.LiveLocal
-				Return "http://local.live.com/default.aspx?v=2&cp=" & Me.Latitude & "~" & Me.Longitude & "&lvl=16&style=h&rtp=pos." & Me.Latitude & "_" & Me.Longitude & "_"
+				Return "http://local.live.com/default.aspx?v=2&cp=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "~" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&lvl=16&style=h&rtp=pos." & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_"
 			Case Else
 				Return ""
 		End Select
@@ -1332,11 +1332,11 @@ Partial Public Class TrackstickLocation
 	Public Shared Function GetMapLinkURL(ByVal latitude As Double, ByVal longitude As Double, ByVal maplink As InternetMapLink) As String
 		Select Case maplink
 			Case InternetMapLink.GoogleMaps
-				Return "http://maps.google.com/maps?q=" & latitude & "+" & longitude & "&h=en&t=h"
+				Return "http://maps.google.com/maps?q=" & latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "+" & longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&h=en&t=h"
 			Case InternetMapLink.MapQuest
-				Return "http://www.mapquest.com/maps/map.adp?searchtype=address&formtype=address&latlongtype=decimal&latitude=" & latitude & "&longitude=" & longitude & "&zoom=9"
+				Return "http://www.mapquest.com/maps/map.adp?searchtype=address&formtype=address&latlongtype=decimal&latitude=" & latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&longitude=" & longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&zoom=9"
 			Case InternetMapLink.LiveLocal
-				Return "http://local.live.com/default.aspx?v=2&cp=" & latitude & "~" & longitude & "&lvl=16&style=h&rtp=pos." & latitude & "_" & longitude & "_"
+				Return "http://local.live.com/default.aspx?v=2&cp=" & latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "~" & longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&lvl=16&style=h&rtp=pos." & latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_" & longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_"
 			Case Else
 				Return ""
 		End Select

@@ -531,11 +531,11 @@ Public Class ExportHTML
             alt = "0"
         Else
             speed = location.GetSpeed(False)
-            dir = location.Course
-            alt = location.GetAltitude(False)
+            dir = location.Course.ToString(Globalization.CultureInfo.InvariantCulture)
+            alt = CDbl(location.GetAltitude(False)).ToString(Globalization.CultureInfo.InvariantCulture)
         End If
-        Dim lat As String = location.Latitude
-        Dim lon As String = location.Longitude
+        Dim lat As String = location.Latitude.ToString(Globalization.CultureInfo.InvariantCulture)
+        Dim lon As String = location.Longitude.ToString(Globalization.CultureInfo.InvariantCulture)
 
         ' Incremented before use, so the first row's arrow id is "arrow1".
         iRowNum += 1
