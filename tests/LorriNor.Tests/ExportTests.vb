@@ -16,7 +16,14 @@ Public Class ExportTests
     <InlineData(LorriNor.FormMain.ExportFileType.RichText)>
     <InlineData(LorriNor.FormMain.ExportFileType.CSV)>
     <InlineData(LorriNor.FormMain.ExportFileType.GPX)>
-    Public Sub ExportHoldsTheLocationsInItsFormat(ByVal ExportType As LorriNor.FormMain.ExportFileType)
+    <InlineData(LorriNor.FormMain.ExportFileType.KMZFlyThrough, "de-DE")>
+    <InlineData(LorriNor.FormMain.ExportFileType.KMZPushpins, "de-DE")>
+    <InlineData(LorriNor.FormMain.ExportFileType.WebPage, "de-DE")>
+    <InlineData(LorriNor.FormMain.ExportFileType.GPX, "de-DE")>
+    Public Sub ExportHoldsTheLocationsInItsFormat(ByVal ExportType As LorriNor.FormMain.ExportFileType, Optional ByVal CultureName As String = "")
+        ' A culture with a decimal comma still writes the coordinates with a point.
+        Dim userCulture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        If CultureName <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(CultureName)
         Dim t0 As New Date(2008, 6, 28, 14, 5, 0)
         Dim locations As New TrackstickLocations
         locations.DeviceName = "Ann's logger"
@@ -30,7 +37,11 @@ Public Class ExportTests
         Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N"))
         Dim fileName As String = IO.Path.Combine(folder, "trip (Web Page)", "trip." & {"kmz", "kmz", "kmz", "html", "rtf", "csv", "gpx"}(ExportType))
 
-        Assert.True(LorriNor.FormMain.ExportFile(locations, ExportType, fileName))
+        Try
+            Assert.True(LorriNor.FormMain.ExportFile(locations, ExportType, fileName))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = userCulture
+        End Try
 
         Dim text As String
         Select Case ExportType

@@ -97,6 +97,12 @@ Public Class LocationsTests
         filter.SetMinMax(Trip)
         Assert.Equal(25, filter.MaxSpeed)
         Assert.Equal(7, filter.MaxRecordNum)
+
+        ' A first reading out of range (about 307 C) gives way to the ones in range.
+        Dim locations As New TrackstickLocations
+        locations.Add(Join(Record(1, T0, 45.0, -75.0, tempRaw:=1), Record(2, T0.AddMinutes(1), 45.01, -75.0)), False)
+        filter.SetMinMax(locations)
+        Assert.Equal(77, filter.MaxTemp, 1)
     End Sub
 
     ''' <summary>

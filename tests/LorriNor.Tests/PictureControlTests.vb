@@ -54,6 +54,10 @@ Public Class PictureControlTests
         Assert.Equal(2, strip.SelectedIndex)
         Assert.Equal(photos(2), strip.SelectedImageLocation)
         Assert.Equal(1, changes)
+
+        strip.RemoveAllPictures()
+        Assert.Equal(-1, strip.SelectedIndex)
+        Assert.Equal("", strip.SelectedImageLocation)
     End Sub
 
     <Fact>
