@@ -511,7 +511,6 @@ Partial Public Class FormPhotoProperties
         'Geotagging parameters
         Dim SetDirection As Boolean = FormPreferences.PhotoSetDirection
         Dim SetOnlyMatchedPhotos As Boolean = frmGeotag.optAllMatchedPhotos.Checked
-        Dim result As DialogResult = frmGeotag.Result
 
         'Upload parameters
         Dim upload As Boolean = frmGeotag.chkUploadToFlickr.Checked
@@ -550,8 +549,6 @@ Partial Public Class FormPhotoProperties
         Dim watermark_photo As Boolean = frmGeotag.chkWatermarkPhoto.Checked
         Dim watermark_bottom As Boolean = frmGeotag.optWatermarkBottom.Checked
 
-        'Proceed with geotagging if everything checks out
-        If result <> DialogResult.OK Then Exit Sub
         Dim Locations As TrackstickLocations = PhotosLocations
 
         'Create a new worker status form
