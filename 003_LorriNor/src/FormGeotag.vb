@@ -812,6 +812,7 @@ Public Class FormGeotag
                 If bytesNeeded > bytesRemaining Then
                     MsgBox(message, MsgBoxStyle.Exclamation)
                     cboFlickrUsr.SelectedItem = cboFlickrUsr.Items(0)
+                    lblAccountStatus.Text = ""
                     OK_Button.Enabled = True
                     Exit Sub
                 End If
@@ -871,8 +872,8 @@ Public Class FormGeotag
             lblAccountStatus.Text = ""
         End If
 
-        ' OK is re-enabled after errors too. The quota refusal above enables it before exiting
-        ' early.
+        ' OK is re-enabled after errors too. The quota refusal above clears the status and enables
+        ' OK before exiting early.
         OK_Button.Enabled = True
     End Sub
 
