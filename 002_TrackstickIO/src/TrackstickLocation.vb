@@ -1314,16 +1314,7 @@ Partial Public Class TrackstickLocation
 	''' Gets the URL link by using the default map link provider or else.
 	''' </summary>
 	Public Function GetMapLinkURL() As String
-		Select Case Me.mlMapLink
-			Case InternetMapLink.GoogleMaps
-				Return "http://maps.google.com/maps?q=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "+" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&h=en&t=h"
-			Case InternetMapLink.MapQuest
-				Return "http://www.mapquest.com/maps/map.adp?searchtype=address&formtype=address&latlongtype=decimal&latitude=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&longitude=" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&zoom=9"
-			Case InternetMapLink.LiveLocal
-				Return "http://local.live.com/default.aspx?v=2&cp=" & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "~" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "&lvl=16&style=h&rtp=pos." & Me.Latitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_" & Me.Longitude.ToString(Globalization.CultureInfo.InvariantCulture) & "_"
-			Case Else
-				Return ""
-		End Select
+		Return GetMapLinkURL(Me.Latitude, Me.Longitude, Me.mlMapLink)
 	End Function
 
 	''' <summary>
