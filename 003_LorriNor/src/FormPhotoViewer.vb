@@ -244,6 +244,10 @@ Public Class FormPhotoViewer
         Dim args(1) As Object
         args(0) = fi.Length
         args(1) = SetToolTip
+        ' A second photo may be loaded while the copy for the first is still pending.
+        Do While LoadAllOtherPictureBoxes.IsBusy
+            Application.DoEvents()
+        Loop
         LoadAllOtherPictureBoxes.RunWorkerAsync(args)
     End Sub
     ''' <summary>
@@ -1543,6 +1547,8 @@ Public Class FormPhotoViewer
                 Case Else
                     zpb = Nothing
             End Select
+            ' Thumbnail View has no picture box to zoom.
+            If zpb Is Nothing Then Exit Sub
 
             Dim sNewText As String
             sNewText = ValidateZoomPct(ToolStripComboBoxZoom.Text)

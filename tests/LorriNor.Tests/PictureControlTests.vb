@@ -101,4 +101,34 @@ Public Class PictureControlTests
         Assert.Equal(0, grid.PictureCount)
     End Sub
 
+    ''' <summary>
+    ''' The photo viewer as the locations window opens it: Next pressed twice in a row shows the
+    ''' third photo, and Enter in the zoom box of Thumbnail View, which has no picture box to zoom,
+    ''' leaves the typed zoom as it is.
+    ''' </summary>
+    <Fact>
+    Public Sub PhotoViewerStepsThroughThePhotosAndTakesTheZoomBoxInThumbnailView()
+        Dim locations As New Trackstick_IO.TrackstickLocations
+        locations.Add(Record(1, New Date(2008, 6, 28, 14, 5, 0), 45.5, -75.5), False)
+        locations(0).PhotoPaths.AddRange(photos)
+        Using viewer As New LorriNor.FormPhotoViewer(locations, locations, False)
+            viewer.Show()
+            Dim watch As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+            Do While (viewer.dgvPhotos.Rows.Count < 3 OrElse Not viewer.tabImageView.Enabled OrElse viewer.FilmstripViewLoader.IsBusy OrElse viewer.ThumbnailViewLoader.IsBusy) AndAlso watch.Elapsed.TotalSeconds < 20
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+
+            viewer.btnSingleViewNext.PerformClick()
+            viewer.btnSingleViewNext.PerformClick()
+            Assert.Equal(photos(2), viewer.picSingleView.Tag)
+
+            viewer.tabImageView.SelectedTab = viewer.tpgThumbnailView
+            viewer.ToolStripComboBoxZoom.Text = "200"
+            GetType(ToolStripControlHost).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(viewer.ToolStripComboBoxZoom, {New KeyPressEventArgs(ChrW(13))})
+            Assert.Equal("200", viewer.ToolStripComboBoxZoom.Text)
+            viewer.Close()
+        End Using
+    End Sub
+
 End Class
