@@ -261,7 +261,7 @@ Partial Public Class FormLocations
             statusForm.Close()
         End If
 
-        If TypeOf e.Result Is Integer Then
+        If e.Error Is Nothing AndAlso TypeOf e.Result Is Integer Then
             Dim fGeotagResult As New FormGeotagResult
             fGeotagResult.lnkOutputDirectory.Text = frmGeotag.txtOutputDirectory.Text
             fGeotagResult.ShowDialog(e.Result & " of " & iMaxProgressValue & " photo(s) geotagged successfully to:")

@@ -279,8 +279,8 @@ Partial Public Class FormPhotoProperties
         ' Gets called when the BackgroundWorker is completed when geotagging operation either completes, is cancelled, or throws an exception.
         Try
             ' First, handle the case where an exception was thrown.
-            If (e.Result IsNot Nothing) AndAlso TypeOf e.Result Is Exception Then
-                Dim ex As Exception = DirectCast(e.Result, Exception)
+            If e.Error IsNot Nothing Then
+                Dim ex As Exception = e.Error
                 SharedMainThreadMessageBox(MyBase.MdiParent, ex.Message, My.Application.Info.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         Catch ex As Exception 'In case StatusForm fform has already been set to nothing or been closed...
@@ -305,7 +305,7 @@ Partial Public Class FormPhotoProperties
             End If
 
             ' Finally, handle the case where the operation succeeded.
-            If TypeOf e.Result Is Integer Then
+            If e.Error Is Nothing AndAlso TypeOf e.Result Is Integer Then
                 ' For example, with 3 photos tagged out of 5 the text is "3 of 5 photo(s)
                 ' geotagged successfully to:".
                 Dim sMessage As String = CStr(e.Result & " of " & iMaxProgressValue & " photo(s) geotagged successfully to:")
