@@ -1269,6 +1269,9 @@ Public Class FormPhotoViewer
                 fs.Close()
                 fs.Dispose()
             End If
+            ' Set here as for the whole set: InitializePhotos may be waiting on the UI thread,
+            ' where RunWorkerCompleted could not run.
+            FilteredPhotosFirstLoaded.Set()
         End Try
     End Sub
     ''' <summary>
