@@ -161,8 +161,8 @@ Partial Public Class FormPhotoProperties
                                     Try
                                         'Add photo to existing set or new set before exiting 
                                         If sFlickrSetID = "" And sFlickrSetTitle <> "" Then
-                                            'Add photo to new set...only need to create the new set once.
-                                            If iTrackstickLocation = 0 And iTrackstickTrackPhotoPath = 0 Then sFlickrSetID = f.PhotosetsCreate(sFlickrSetTitle, sFlickrSetDescription, sFlickrPhotoID).PhotosetId
+                                            'Add photo to new set...only need to create the new set once: its id then takes the other branch.
+                                            sFlickrSetID = f.PhotosetsCreate(sFlickrSetTitle, sFlickrSetDescription, sFlickrPhotoID).PhotosetId
                                         ElseIf sFlickrSetID <> "" Then
                                             'Add photo to existing set.
                                             f.PhotosetsAddPhoto(sFlickrSetID, sFlickrPhotoID)
