@@ -169,6 +169,8 @@ Partial Public Class FormLocations
                                           logoWatermarkPosition)
                     iNumberPhotosGeotagged += 1
                     iGeotaggedPhotoCount += 1
+                    If GeotagErrorPhoto_Photo.Contains(fiPhoto.FullName) Then GeotagErrorPhoto_Photo.Remove(fiPhoto.FullName)
+                    If GeotagErrorPhoto_GeotagErrorMessage.Contains(fiPhoto.FullName) Then GeotagErrorPhoto_GeotagErrorMessage.Remove(fiPhoto.FullName)
                     If bUploadPhotosToFlickr Then
                         If iUploadedPhotoCount = -1 Then iUploadedPhotoCount = 0
                         ' The second report of the same value shows the uploading text.
@@ -219,6 +221,8 @@ Partial Public Class FormLocations
                 ElseIf sFlickrSetID <> "" Then
                     f.PhotosetsAddPhoto(sFlickrSetID, sFlickrPhotoID)
                 End If
+                If UploadErrorPhoto_Photo.Contains(fiPhoto.FullName) Then UploadErrorPhoto_Photo.Remove(fiPhoto.FullName)
+                If UploadErrorPhoto_UploadErrorMessage.Contains(fiPhoto.FullName) Then UploadErrorPhoto_UploadErrorMessage.Remove(fiPhoto.FullName)
                 Return sFlickrSetID
             Catch ex As Exception
                 If UploadErrorPhoto_Photo.Contains(fiPhoto.FullName) Then UploadErrorPhoto_Photo.Remove(fiPhoto.FullName)

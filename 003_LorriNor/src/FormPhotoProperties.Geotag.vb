@@ -116,6 +116,9 @@ Partial Public Class FormPhotoProperties
                     ' The dirty flag is cleared only after SetGPSAttributes returns without
                     ' raising.
                     tblPhotos.ResetDirtyFlag(currentLocation.PhotoPaths(iTrackstickTrackPhotoPath))
+                    ' A photo that failed before a retry is no longer listed as failed.
+                    If GeotagErrorPhoto_Photo.Contains(fiPhoto.FullName) Then GeotagErrorPhoto_Photo.Remove(fiPhoto.FullName)
+                    If GeotagErrorPhoto_GeotagErrorMessage.Contains(fiPhoto.FullName) Then GeotagErrorPhoto_GeotagErrorMessage.Remove(fiPhoto.FullName)
 
                     iNumberPhotosGeotagged += 1
                     iGeotaggedPhotoCount += 1
@@ -168,6 +171,8 @@ Partial Public Class FormPhotoProperties
                                             f.PhotosetsAddPhoto(sFlickrSetID, sFlickrPhotoID)
                                         End If
                                         fDialogResult1 = DialogResult.OK
+                                        If UploadErrorPhoto_Photo.Contains(fiPhoto.FullName) Then UploadErrorPhoto_Photo.Remove(fiPhoto.FullName)
+                                        If UploadErrorPhoto_UploadErrorMessage.Contains(fiPhoto.FullName) Then UploadErrorPhoto_UploadErrorMessage.Remove(fiPhoto.FullName)
                                     Catch ex As Exception
                                         'Add photo path exception is added to collections of upload errors
                                         If UploadErrorPhoto_Photo.Contains(fiPhoto.FullName) Then UploadErrorPhoto_Photo.Remove(fiPhoto.FullName)
