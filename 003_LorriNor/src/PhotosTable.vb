@@ -322,7 +322,7 @@ Public Class PhotosTable
         Try
           ' The file is written before the table. If the EXIF write throws, the row keeps its old
           ' date. Rows with a DBNull date fail CDate and are skipped.
-          EXIF.SetDateTime(Me.Rows(iRecord)("Photo"), Me.Rows(iRecord)("Photo"), CDate(Me.Rows(iRecord)("DatePictureTaken")).Add(Offset))
+          EXIF.SetDateTime(Me.Rows(iRecord)("PhotoPath"), Me.Rows(iRecord)("PhotoPath"), CDate(Me.Rows(iRecord)("DatePictureTaken")).Add(Offset))
           Me.Rows(iRecord)("DatePictureTaken") = CDate(Me.Rows(iRecord)("DatePictureTaken")).Add(Offset)
           If UpdateProgressMethod IsNot Nothing Then
             UpdateProgressMethod.DynamicInvoke(iRecord + 1)

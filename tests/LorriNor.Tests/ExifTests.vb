@@ -26,6 +26,12 @@ Public Class ExifTests
         EXIF.SetDateTime(path, path, Taken)
         EXIF.SetDateTime(path, path, Taken.AddHours(2))
         Assert.Equal(Taken.AddHours(2), EXIF.GetDateTime(path))
+        ' The photo viewer's table lists file names alone; offsetting its dates still moves the
+        ' date in the photo.
+        Dim tblPhotos As New LorriNor.PhotosTable("Photos", False)
+        tblPhotos.AddPhoto(New IO.FileInfo(path), CType(Nothing, LorriNor.LocationsTable))
+        tblPhotos.OffsetAllDates(TimeSpan.FromHours(1))
+        Assert.Equal(Taken.AddHours(3), EXIF.GetDateTime(path))
     End Sub
 
     <Fact>
