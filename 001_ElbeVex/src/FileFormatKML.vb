@@ -245,6 +245,7 @@ Public MustInherit Class FileFormatKML
                 ' Zero, the default, means no resized copies are written under photos/.
                 If iPhotoResizePixels > 0 Then
                     If LoadCancelled Then Return False
+                    If newImage IsNot Nothing Then newImage.Dispose()
                     newImage = ResizeImage(photo, iPhotoResizePixels)
                     ZipStream.PutNextEntry(New ZipEntry("photos/" & photoInfo.Name))
                     If newImage Is Nothing Then
@@ -254,6 +255,8 @@ Public MustInherit Class FileFormatKML
                     End If
                 End If
                 photoStream.Close()
+                photo.Dispose()
+                If newImage IsNot Nothing Then newImage.Dispose()
                 ' Progress advances by one per photo, after all of its entries are written.
                 If UpdateProgressDelegate IsNot Nothing Then UpdateProgressDelegate.Invoke(1)
             Next
