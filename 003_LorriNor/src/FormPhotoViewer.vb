@@ -173,7 +173,9 @@ Public Class FormPhotoViewer
         ToolStripComboBoxZoom.Enabled = False
         ToolStripPictureNav.Enabled = False
 
-        ' Image.FromFile keeps the file open until the Image is disposed.
+        ' Image.FromFile keeps the file open until the Image is disposed. The photo shown before is
+        ' disposed here, unless it is a set's first photo, which is shown again on a set change.
+        If iCurrImage IsNot Nothing AndAlso iCurrImage IsNot imgAllPhotosFirst AndAlso iCurrImage IsNot imgFilteredPhotosFirst Then iCurrImage.Dispose()
         iCurrImage = Image.FromFile(ImagePath)
 
         Dim iBmpSize As Size = iCurrImage.Size
